@@ -1,0 +1,18 @@
+#!/usr/bin/env bash
+# Builds everything and runs the tests; installs only what is missing.
+set -e
+cd "$(dirname "$0")"
+SUDO=""; [ "$(id -u)" = 0 ] || SUDO=sudo
+need=""
+command -v mono >/dev/null || need="$need mono-complete"
+command -v xvfb-run >/dev/null || need="$need xvfb"
+command -v xauth >/dev/null || need="$need xauth"
+if [ -n "$need" ]; then
+  $SUDO apt-get update
+  DEBIAN_FRONTEND=noninteractive $SUDO apt-get install -y $need
+fi
+dotnet restore belraLor.sln
+dotnet build belraLor.sln --no-restore
+export MONO_IOMAP=all
+cd tests/bin/Debug/net48
+xvfb-run -a mono ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe Tests.dll
