@@ -44,7 +44,7 @@ Public Class cDbBadQuestion
         Dim newId = cDb.getNewId()
         dr("timestamp") = Date.Now
         dr("questionSetName") = questionSetName
-        dr("reference") = question.reference.ToString
+        dr("reference") = question.reference(False)
         ' Question and answer text are copied into the row, so the entry keeps the wording from
         ' when it was flagged.
         dr("questionText") = question.questionText

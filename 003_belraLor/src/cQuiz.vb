@@ -138,7 +138,7 @@ Public Class cQuizMeet
         'Fill material with proper age
         For Each book As Material.cBook In material.books
             For Each ch As Material.cChapter In book.chapters
-                ch.age = Material.eMaterialAge.noMaterial
+                ch.age = Global.Material.eMaterialAge.isUnused
                 ' An empty group marks every chapter; otherwise only chapters in that group get
                 ' verse ages.
                 If group = String.Empty Or ch.group = group Then
@@ -148,10 +148,10 @@ Public Class cQuizMeet
                         Dim currentMaterialKey As String = vs.key & ","
                         ' A verse in both lists counts as new.
                         If selectedMaterialKeysNew.Contains(currentMaterialKey) Then
-                            vs.age = Material.eMaterialAge.materialNew
+                            vs.age = Global.Material.eMaterialAge.isNew
                             oContainsMaterialNew = True
                         ElseIf selectedMaterialKeysOld.Contains(currentMaterialKey) Then
-                            vs.age = Material.eMaterialAge.materialOld
+                            vs.age = Global.Material.eMaterialAge.isOld
                             oContainsMaterialOld = True
                         End If
                     Next

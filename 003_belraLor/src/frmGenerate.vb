@@ -303,27 +303,27 @@ Public Class frmGenerate
                     lblMaterialSelectionCode.ForeColor = Color.FromArgb(192, 0, 0)
                     lblCodeWarnings.Visible = True
                     btnGenerate.Enabled = False
-                Case cHashCode.materialProblem.questionSetRevision
+                Case cHashCode.materialProblem.revision
                     lblCodeWarnings.Text = "'Question set revision' incorrect"
                     lblQuestionSetRevision.ForeColor = Color.FromArgb(192, 0, 0)
                     lblCodeWarnings.Visible = True
                     btnGenerate.Enabled = False
-                Case cHashCode.materialProblem.quizzesPerMeet
+                Case cHashCode.materialProblem.quizzes
                     lblCodeWarnings.Text = "'Quizzes per meet' incorrect"
                     lblQuizzesPerMeet.ForeColor = Color.FromArgb(192, 0, 0)
                     lblCodeWarnings.Visible = True
                     btnGenerate.Enabled = False
-                Case cHashCode.materialProblem.questionsPerQuiz
+                Case cHashCode.materialProblem.questions
                     lblCodeWarnings.Text = "'Questions per quiz' incorrect"
                     lblQuestionsPerQuiz.ForeColor = Color.FromArgb(192, 0, 0)
                     lblCodeWarnings.Visible = True
                     btnGenerate.Enabled = False
-                Case cHashCode.materialProblem.quizMeetMaterial
+                Case cHashCode.materialProblem.material
                     lblCodeWarnings.Text = "'Material selection' or new/old % incorrect"
                     lblMaterialSelection.ForeColor = Color.FromArgb(192, 0, 0)
                     lblCodeWarnings.Visible = True
                     btnGenerate.Enabled = False
-                Case cHashCode.materialProblem.ok
+                Case cHashCode.materialProblem.none
                     'does nothing
             End Select
         End If
@@ -501,7 +501,7 @@ Public Class frmGenerate
         Dim selectedNewMaterial As String = selectedMaterial(tvNew)
         Dim selectedOldMaterial As String = selectedMaterial(tvOld)
 
-        If String.Compare(selectedNewMaterial, "") = 0 And String.Compare(selectedOldMaterial, "") = 0 Then
+        If String.Compare(selectedNewMaterial, ",") = 0 And String.Compare(selectedOldMaterial, ",") = 0 Then
             MsgBox("You must first select some Old and/or New material.", MsgBoxStyle.Information, "Selct Material")
             Exit Sub
         End If

@@ -24,11 +24,11 @@ Module modMain
         If programCode = "" Or searchPath = "" Then Exit Sub
         Dim program As Material.cProgram
         Try
-            program = Material.cPrograms.programs().ElementAtOrDefault(CInt(programCode))
+            program = Global.Material.cPrograms.programs().ElementAtOrDefault(CInt(programCode))
         Catch ex As Exception
             Exit Sub
         End Try
-        Dim revisions As SortedList(Of Date, Material.cRevision) = Material.cMaterial.revisions("material" & program.materialSuffix & ".*.xml", searchPath)
+        Dim revisions As SortedList(Of Date, Material.cRevision) = Global.Material.cMaterial.revisions("material" & program.materialSuffix & ".*.xml", searchPath)
         If revisions.Count = 0 Then Exit Sub
         ' Revisions are keyed by date in ascending order, so the last key picks the newest file
         ' matching "material<suffix>.*.xml" in searchPath.
@@ -39,13 +39,13 @@ Module modMain
         ' In this overload programCode is a code passed to cPrograms.program, not an index; an
         ' empty code falls back to "Sr".
         If programCode = "" Then programCode = "Sr"
-        Dim program As Material.cProgram = Material.cPrograms.program(programCode)
+        Dim program As Material.cProgram = Global.Material.cPrograms.program(programCode)
         material = New Material.cMaterial(program, materialStream)
         materialHasQuestions = True
     End Sub
     Public Sub updateMaterial(ByVal programCode As String, ByRef newMaterial As Material.cMaterial)
         If programCode = "" Then programCode = "Sr"
-        Dim program As Material.cProgram = Material.cPrograms.program(programCode)
+        Dim program As Material.cProgram = Global.Material.cPrograms.program(programCode)
         ' The given object is stored by reference and shared with the caller.
         material = newMaterial
         materialHasQuestions = True
