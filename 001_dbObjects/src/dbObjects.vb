@@ -406,6 +406,7 @@ Public Class cDbTeam
     Public Sub quizzerAdd(quizzer As cDbQuizzer)
         ' A quizzer id already on this team throws.
         _quizzersById.Add(quizzer.id, quizzer)
+        quizzer._team = Me
     End Sub
 
     Public Shared Function insert(teamName As String) As cDbTeam
@@ -526,6 +527,7 @@ Public Class cDbQuizzer
     ''' </summary>
     Public Sub bookChapterAdd(bookChapter As cDbBookChapter)
         _bookChaptersByName.Add(bookChapter.bookChapterName, bookChapter)
+        bookChapter._quizzer = Me
     End Sub
 
     Public Sub bookChapterRemove(bookChapterName As String)
@@ -551,6 +553,7 @@ Public Class cDbQuizzer
         Dim quizzer As New cDbQuizzer(dr)
 
         team.quizzerAdd(quizzer)
+        allQuizzersById.Add(quizzer.id, quizzer)
 
         teamQuizzerBookChapterSave()
 
@@ -782,6 +785,7 @@ Public Class cDbHistory
     End Function
 
     Public Sub delete(quiz As cDbQuiz)
+        quizHistoryById.Remove(id)
         dsHistory.Tables("history").Rows.Remove(_dr)
         historySave(quiz)
     End Sub
@@ -834,9 +838,8 @@ Public Class cDbBadQuestion
         Get
             Dim s As String = _dr.Item("notes").ToString
 
-            ' A stored "notes" reads as empty. The "none" written on insert is returned as it
-            ' stands.
-            If s = "notes" Then
+            ' The "none" written on insert reads as empty.
+            If s = "none" Then
                 Return ""
             Else
                 Return s

@@ -123,7 +123,7 @@ Public Class cHashCode
             Return materialProblem.questions
         End If
 
-        If (Not master.Substring(5, 5) = entered.Substring(5, 5)) Then
+        If (Not master.Substring(6, 5) = entered.Substring(6, 5)) Then
             Return materialProblem.material
         End If
 

@@ -11,7 +11,7 @@ Public Class frmQuizMaster
     Private _interfaceDeviceNotFound As Boolean = False
     Private _settingTeamInfo As Boolean = False
     Private _showing As Boolean = False
-    Private _meet As New List(Of List(Of cQmQuestion))
+    Friend _meet As New List(Of List(Of cQmQuestion))
     Private _quizIndex As Integer = -1
     Private _questionIndex As Integer = -1
 

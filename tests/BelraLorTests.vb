@@ -1,0 +1,232 @@
+Imports System.Windows.Forms
+Imports belraLor
+
+' The program's forms, settings and storage are shared state: run one test at a time.
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+''' <summary>
+''' Runs the program's parts as its main window joins them, in a fresh working folder that holds
+''' what its output folder holds: the schemas and the sample question sets in ./resources.
+''' </summary>
+Friend Module Desk
+    Friend ReadOnly repo As String = findRepo()
+    Friend padFile As String
+
+    Private Function findRepo() As String
+        Dim dir = AppDomain.CurrentDomain.BaseDirectory
+        Do Until IO.File.Exists(IO.Path.Combine(dir, "belraLor.sln"))
+            dir = IO.Path.GetDirectoryName(dir.TrimEnd(IO.Path.DirectorySeparatorChar))
+        Loop
+        Return dir
+    End Function
+
+    Function freshFolder() As String
+        Dim folder = IO.Path.Combine(IO.Path.GetTempPath(), "belraLorTests", Guid.NewGuid.ToString("N"))
+        IO.Directory.CreateDirectory(IO.Path.Combine(folder, "resources"))
+        For Each xsd In {"dsTeam.xsd", "dsBadQuestion.xsd"}
+            IO.File.Copy(IO.Path.Combine(repo, "003_belraLor", "src", xsd), IO.Path.Combine(folder, xsd))
+        Next
+        For Each sample In IO.Directory.GetFiles(IO.Path.Combine(repo, "stubs", "ixrovio", "material", "Sr"))
+            IO.File.Copy(sample, IO.Path.Combine(folder, "resources", IO.Path.GetFileName(sample)))
+        Next
+        Environment.CurrentDirectory = folder
+        padFile = IO.Path.Combine(folder, "pads.txt")
+        IO.File.WriteAllText(padFile, "")
+        Environment.SetEnvironmentVariable("IXROVIO_PADS", padFile)
+        belraLor.My.MySettings.Default.Reset()
+        cDb.dsTeam = New Data.DataSet
+        cDb.allTeamsByName.Clear()
+        cDb.dsBadQuestion = New Data.DataSet
+        cDb.allBadQuestionsByTimeStamp.Clear()
+        Return folder
+    End Function
+
+    Sub reopenDb()
+        cDb.dsTeam = New Data.DataSet
+        cDb.allTeamsByName.Clear()
+        cDb.dsBadQuestion = New Data.DataSet
+        cDb.allBadQuestionsByTimeStamp.Clear()
+        cDb.open()
+    End Sub
+
+    Function openDesk() As frmQuizMaster
+        Dim desk As New frmQuizMaster
+        desk.Show()
+        wait(100)
+        Return desk
+    End Function
+
+    ''' <summary>
+    ''' Lets the window run until the condition holds, for up to five seconds.
+    ''' </summary>
+    Sub waitFor(ByVal condition As Func(Of Boolean))
+        Dim until = Now.AddSeconds(5)
+        Do Until condition() OrElse Now > until
+            wait(50)
+        Loop
+    End Sub
+
+    Sub wait(ByVal milliseconds As Integer)
+        Dim until = Now.AddMilliseconds(milliseconds)
+        Do While Now < until
+            Application.DoEvents()
+            Threading.Thread.Sleep(10)
+        Loop
+    End Sub
+
+    ''' <summary>
+    ''' Plays the pads: appends reports to the stand-in's device file and lets it poll them.
+    ''' </summary>
+    Sub pads(ParamArray reports() As String)
+        IO.File.AppendAllText(padFile, String.Join(vbLf, reports) & vbLf)
+        wait(300)
+    End Sub
+
+    ''' <summary>
+    ''' Runs a step, answering each modal dialog it opens with its OK, Save or Open button; returns
+    ''' the dialogs' captions.
+    ''' </summary>
+    Function answeringDialogs(ByVal stepToRun As Action) As List(Of String)
+        Dim captions As New List(Of String)
+        Dim timer As New Timer With {.Interval = 300}
+        AddHandler timer.Tick, Sub()
+                                   For Each dialog As Form In Application.OpenForms.Cast(Of Form).Where(Function(f) f.Modal).ToList
+                                       captions.Add(dialog.Text)
+                                       Dim answer = findButton(dialog)
+                                       If answer IsNot Nothing Then answer.PerformClick() Else dialog.Close()
+                                   Next
+                               End Sub
+        timer.Start()
+        stepToRun()
+        timer.Stop()
+        Return captions
+    End Function
+
+    Private Function findButton(ByVal parent As Control) As Button
+        For Each child As Control In parent.Controls
+            If TypeOf child Is Button AndAlso {"OK", "Save", "Open"}.Contains(child.Text.Replace("&", "")) Then Return child
+            Dim found = findButton(child)
+            If found IsNot Nothing Then Return found
+        Next
+        Return Nothing
+    End Function
+
+    Function light(ByVal seat As ctlSeat) As Label
+        Return seat.Controls.Find("lblLight", True).Cast(Of Label).Single
+    End Function
+End Module
+
+Public Class BelraLorTests
+
+    <Fact> Sub PadReportsLightSeatsInOrder()
+        freshFolder()
+        ' String one: closed circuit from the right; two: closed from the left; three: open from the left.
+        belraLor.My.MySettings.Default.stringIsClosedCircuit3 = False
+        Dim desk = openDesk()
+        ' A quizzer who jumps and sits again within a second of the reference flashes: an error.
+        desk.chkReference.Checked = True
+        desk.chkReference.Checked = False
+        pads("0 0 31 31 0", "0 0 31 30 0", "0 0 31 31 0")
+        Assert.Equal("Error", light(desk.team2.seat1).Text)
+        Assert.False(desk.interfaceDeviceNotFound)
+        pads("0 0 30 31 0")
+        Assert.True(desk.team1.seat5.isJumpWinner)
+        Assert.Equal("5/Team 1", desk.lblJumpWinner.Text)
+        pads("0 0 30 29 1")
+        Assert.Equal(belraLor.My.MySettings.Default.quizzerUpColor2nd, desk.team2.seat2.pnlBackground.BackColor)
+        Assert.Equal(belraLor.My.MySettings.Default.quizzerUpColorNth, desk.team3.seat1.pnlBackground.BackColor)
+        pads("0 0 31 31 0")
+        Assert.Equal("", desk.lblJumpWinner.Text)
+        desk.Close()
+    End Sub
+
+    <Fact> Sub MissingPadBoxIsReported()
+        freshFolder()
+        IO.File.Delete(padFile)
+        Dim desk = openDesk()
+        Assert.True(desk.interfaceDeviceNotFound)
+        desk.Close()
+    End Sub
+
+    <Fact> Sub SeatWizardDetectsStrings()
+        freshFolder()
+        Dim desk = openDesk()
+        Dim seat As New frmSeat(desk)
+        seat.Show()
+        pads("0 0 31 31 31")
+        seat.btnWizardStart.PerformClick()
+        ' Everyone stands: strings one and two read all standing (Acme), three all seated (Quiz Time).
+        pads("0 0 0 0 31")
+        waitFor(Function() seat.lblWizard.Text.StartsWith("Trigger seat pad 1"))
+        ' Pad 1 of each string; string two's first seat is its fifth pad, so it runs from the right.
+        pads("0 0 16 16 30")
+        waitFor(Function() seat.lblWizard.Text.StartsWith("All strings have been detected"))
+        Dim settings = belraLor.My.MySettings.Default
+        Assert.Equal({True, True, False}, {settings.stringIsClosedCircuit1, settings.stringIsClosedCircuit2, settings.stringIsClosedCircuit3})
+        Assert.Equal({False, False, True}, {settings.stringIsFromLeft1, settings.stringIsFromLeft2, settings.stringIsFromLeft3})
+        seat.Close()
+        desk.Close()
+    End Sub
+
+    <Fact> Sub TeamsAreSavedListedAndImported()
+        freshFolder()
+        Dim desk = openDesk()
+        desk.team1.cboTeamName.Text = "Eagles"
+        GetType(Control).GetMethod("OnLostFocus", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(desk.team1.cboTeamName, {EventArgs.Empty})
+        Assert.Contains("Eagles", desk.team3.cboTeamName.Items.Cast(Of String))
+        Assert.Equal("Team 3", desk.team3.text)
+        cDbTeam.delete("Eagles")
+        Assert.Empty(cDb.allTeamsByName)
+        IO.File.WriteAllText("teams.txt", "Lions" & vbCrLf & "Ann Lee" & vbCrLf & vbCrLf & """Bears""" & vbCrLf & vbCrLf & "Lions" & vbCrLf)
+        cDbTeam.load("teams.txt")
+        reopenDb()
+        Assert.Equal({"Bears", "Lions"}, cDb.allTeamsByName.Keys.OrderBy(Function(n) n).ToArray)
+        desk.Close()
+    End Sub
+
+    <Fact> Sub BadQuestionIsSavedAndReadBack()
+        freshFolder()
+        cDb.open()
+        updateMaterial("0", "./resources")
+        Dim question As New cQmQuestion("James", "2", "3", "Who sat in the good place?", "The rich visitor", "", Nothing)
+        cDbBadQuestion.insert(modMain.material.currentRevision.ToString, question, "answer is wrong")
+        reopenDb()
+        Dim saved = cDb.allBadQuestionsByTimeStamp.Values.Single
+        Assert.Same(modMain.material.book("James").chapter("2").verse("3"), saved.reference.verse)
+        Assert.Equal("answer is wrong", saved.notes)
+        Assert.Equal("The rich visitor", saved.answerText)
+    End Sub
+
+    <Fact> Sub ExportedSettingsAreImported()
+        Dim folder = freshFolder()
+        Dim settings = belraLor.My.MySettings.Default
+        cDb.open()
+        cDbTeam.insert("Eagles")
+        settings.jumpWinnerLabel = "First up"
+        settings.quizzerUpColor1st = Drawing.Color.FromArgb(1, 2, 3)
+        answeringDialogs(Sub() exportSettings())
+        Dim exported = IO.Directory.GetFiles(folder, "settings*").Single
+        cDbTeam.clear()
+        settings.jumpWinnerLabel = "x"
+        IO.File.Delete(IO.Path.Combine("resources", "material.JamesJude1.xml"))
+        Assert.Contains("Settings Import Complete", answeringDialogs(Sub() importSettings(exported)))
+        Assert.Equal("First up", settings.jumpWinnerLabel)
+        Assert.Equal(Drawing.Color.FromArgb(1, 2, 3).ToArgb, settings.quizzerUpColor1st.ToArgb)
+        Assert.Equal({"Eagles"}, cDb.allTeamsByName.Keys.ToArray)
+        Assert.True(IO.File.Exists(IO.Path.Combine("resources", "material.JamesJude1.xml")))
+    End Sub
+
+    <Fact> Sub BuildsRtfFromSplitText()
+        Assert.Equal({"Hi", ",", "", " ", "you"}, stripAndSplitText("Hi, you", False))
+        Assert.Equal({"who", " ", "ran"}, stripAndSplitText("Who ran", True))
+        Dim font As New Drawing.Font("Arial", 10)
+        Dim c = Drawing.Color.Red
+        ' "Not" underlines the question's words that the verse lacks.
+        Dim rtf = buildQuestionRtf("James 1:1", "Who ran home?", {"who", "ran"}, c, c, c, c, font, "Not", True, True)
+        Assert.Contains("\fs20\cf1 BAD...\strike James 1:1\strike0  Who ran \ul home\ul0 ?\par }", rtf)
+        Assert.DoesNotContain("BAD", buildQuestionRtf("J", "Who", {}, c, c, c, c, font, "None", False, False))
+        Dim answer = buildAnswerRtf("Paul OR Simon (*FF*Saul)", c, c, font)
+        Assert.Contains("\cf1 • Paul\par\cf1 • Simon \par\cf3 FF: Saul\par}", answer)
+    End Sub
+
+End Class
