@@ -1,22 +1,8 @@
 #!/usr/bin/env bash
-# Builds everything and runs the tests; installs only what is missing.
+# Builds everything and runs the tests; exits non-zero on any failure.
 set -e
 cd "$(dirname "$0")"
-SUDO=""; [ "$(id -u)" = 0 ] || SUDO=sudo
-need=""
-command -v mono >/dev/null || need="$need mono-complete"
-command -v xvfb-run >/dev/null || need="$need xvfb"
-command -v xauth >/dev/null || need="$need xauth"
-command -v cc >/dev/null || need="$need gcc"
-if [ -n "$need" ]; then
-  $SUDO apt-get update
-  DEBIAN_FRONTEND=noninteractive $SUDO apt-get install -y $need
-fi
-dotnet restore belraLor.sln
-dotnet build belraLor.sln --no-restore
-# The user32 stand-in, beside the program and the tests (App.config maps user32 to it for Mono).
-cc -shared -fPIC -o 003_belraLor/src/bin/Debug/net48/libuser32.so stubs/user32/user32.c
-cp 003_belraLor/src/bin/Debug/net48/libuser32.so tests/bin/Debug/net48/
+bash build.sh
 export MONO_IOMAP=all
 cd tests/bin/Debug/net48
 xvfb-run -a mono ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe Tests.dll

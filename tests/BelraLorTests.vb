@@ -230,3 +230,131 @@ Public Class BelraLorTests
     End Sub
 
 End Class
+
+''' <summary>
+''' Generating a quizmeet in the Generate window and running it in the main window.
+''' </summary>
+Public Class QuizRunTests
+
+    ''' <summary>
+    ''' James 1 and 2 new, James 3 and Jude old, 2 quizzes of 50 questions, 50% new.
+    ''' </summary>
+    Private Shared Function openGenerate(ByVal desk As frmQuizMaster) As frmGenerate
+        Dim generate As New frmGenerate(desk)
+        generate.Show()
+        For Each path In {"James\ch. 1", "James\ch. 2"}
+            generate.tvNew.Nodes.Find(path, True).Single.Checked = True
+        Next
+        For Each path In {"James\ch. 3", "Jude"}
+            generate.tvOld.Nodes.Find(path, True).Single.Checked = True
+        Next
+        generate.ddlQuizzesPerMeet.SelectedIndex = 1
+        generate.ddlQuestionsPerQuiz.SelectedIndex = 0
+        generate.ddlNewPercentage.SelectedIndex = 5
+        Return generate
+    End Function
+
+    Private Shared Sub generateMeet(ByVal desk As frmQuizMaster, ByVal quizCode As String)
+        Dim generate = openGenerate(desk)
+        generate.txtQuizCode.Text = quizCode
+        Assert.Empty(answeringDialogs(Sub() generate.btnGenerate.PerformClick()))
+    End Sub
+
+    Private Shared Function questionTexts(ByVal desk As frmQuizMaster) As List(Of String)
+        Return desk._meet.SelectMany(Function(quiz) quiz).Select(Function(q) q.reference(False) & " " & q.questionText).ToList
+    End Function
+
+    <Fact> Sub GeneratedMeetRunsInTheWindow()
+        freshFolder()
+        Dim desk = openDesk()
+        generateMeet(desk, Global.Material.cHashCode.quizCode(4242))
+        Assert.Contains(Global.Material.cHashCode.quizCode(4242), belraLor.My.MySettings.Default.lastGeneratedQuizmeetFilename)
+        Assert.Equal({50, 50}, desk._meet.Select(Function(quiz) quiz.Count).ToArray)
+        Dim questions = desk._meet.SelectMany(Function(quiz) quiz).ToList
+        Assert.Equal(100, questions.Select(Function(q) q.materialQuestion).Distinct.Count)
+        Assert.Equal(50, questions.Where(Function(q) q.materialQuestion.verse.age = Global.Material.eMaterialAge.isNew).Count)
+        Assert.Contains(questions, Function(q) q.materialQuestion.isQuote)
+        ' Moving on marks a question read; a bad one is logged and shown as such.
+        desk.btnNext.PerformClick()
+        desk.btnPrevious.PerformClick()
+        Assert.True(questions(0).wasRead)
+        Assert.False(questions(2).wasRead)
+        Assert.Contains("Bad question", answeringDialogs(Sub() desk.btnBadQuestion.PerformClick()))
+        Assert.StartsWith("BAD..." & questions(0).reference(False), desk.rtbQuestion.Text)
+        Assert.Equal(questions(0).reference(False), cDb.allBadQuestionsByTimeStamp.Values.Single.reference.ToString)
+        Assert.Equal(questions(0).verseText, desk.rtbVerse.Text)
+        desk.Close()
+    End Sub
+
+    <Fact> Sub SameCodeGivesSameMeet()
+        freshFolder()
+        Dim desk = openDesk()
+        generateMeet(desk, Global.Material.cHashCode.quizCode(777))
+        Dim first = questionTexts(desk)
+        generateMeet(desk, Global.Material.cHashCode.quizCode(777))
+        Assert.Equal(first, questionTexts(desk))
+        generateMeet(desk, Global.Material.cHashCode.quizCode(778))
+        Assert.NotEqual(first, questionTexts(desk))
+        desk.Close()
+    End Sub
+
+    <Fact> Sub SavedMeetReopensAtLastQuestion()
+        freshFolder()
+        Dim desk = openDesk()
+        generateMeet(desk, Global.Material.cHashCode.quizCode(99))
+        desk.cboQuiz.SelectedIndex = 1
+        desk.numQuestion.Value = 5
+        Dim shown = desk._meet(1)(4).questionText
+        desk.Close()
+        modMain.material = Nothing
+        ' The next start opens the saved zip, with the question set stored in it.
+        desk = openDesk()
+        Assert.Equal(shown, desk._meet(1)(4).questionText)
+        Assert.Equal("of 50", desk.lblQuestionCount.Text)
+        Assert.Equal(1, desk.cboQuiz.SelectedIndex)
+        Assert.Equal(5D, desk.numQuestion.Value)
+        Assert.NotNull(desk._meet(1)(4).materialQuestion)
+        Assert.Equal("James and Jude sample, revision 2", modMain.material.currentRevision.name)
+        desk.Close()
+    End Sub
+
+    <Fact> Sub PracticeUsesSavedNewMaterial()
+        freshFolder()
+        belraLor.My.MySettings.Default.generateNewMaterialKeys = New Specialized.StringCollection From {"Sr|Jude 1:1,Jude 1:2,Jude 1:3,"}
+        Dim desk = openDesk()
+        desk.mnuToolsPracticeQuotes.PerformClick()
+        Assert.Equal(3, desk._meet.Single.Count)
+        Assert.True(desk._meet.Single.All(Function(q) q.materialQuestion.isQuote))
+        desk.mnuToolsPracticeQuiz.PerformClick()
+        Assert.True(desk._meet.Single.Count > 3)
+        Assert.True(desk._meet.Single.All(Function(q) q.reference(False).StartsWith("Jude 1:")))
+        desk.Close()
+    End Sub
+
+    <Fact> Sub CodeWarningsBlockGenerate()
+        freshFolder()
+        Dim desk = openDesk()
+        Dim generate = openGenerate(desk)
+        generate.txtQuizCode.Text = "1234-5678"
+        Assert.Equal("'Quiz Code' invalid", generate.lblCodeWarnings.Text)
+        Assert.False(generate.btnGenerate.Enabled)
+        generate.txtQuizCode.Text = ""
+        ' A material code made for 3 quizzes per meet names the wrong setting.
+        Dim revision = CType(generate.ddlRevision.SelectedItem, Global.Material.cRevision)
+        generate.txtMaterialCode.Text = Global.Material.cHashCode.materialCode(revision, 3, 50, ",", ",", 50)
+        Assert.Equal("'Quizzes per meet' incorrect", generate.lblCodeWarnings.Text)
+        generate.txtMaterialCode.Text = "0000-0000-0000"
+        Assert.Equal("'Material Code' invalid", generate.lblCodeWarnings.Text)
+        generate.txtMaterialCode.Text = ""
+        ' With nothing selected, Generate asks for material.
+        generate.btnClearNew.PerformClick()
+        generate.btnClearOld.PerformClick()
+        Assert.True(generate.btnGenerate.Enabled)
+        Dim lastMeet = belraLor.My.MySettings.Default.lastGeneratedQuizmeetFilename
+        Assert.Contains("Selct Material", answeringDialogs(Sub() generate.btnGenerate.PerformClick()))
+        Assert.Equal(lastMeet, belraLor.My.MySettings.Default.lastGeneratedQuizmeetFilename)
+        generate.Close()
+        desk.Close()
+    End Sub
+
+End Class

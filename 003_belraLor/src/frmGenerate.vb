@@ -526,7 +526,7 @@ Public Class frmGenerate
         ' Index 0 gives (0 + 10) * 5 = 50 questions; index 10 gives 100, matching the list's steps
         ' of 5.
         Dim noOfQuestions As Integer = (ddlQuestionsPerQuiz.SelectedIndex + 10) * 5
-        _material.requestedQuotePercent = _material.program.quotePercent / 100
+        _material.requestedQuotePercent = _material.program.quotePercent
         ' The new-material share is passed as 0 to 100, for example index 8 gives 80.
         _quizMeet = New cQuizMeet(_material, noOfQuizes, noOfQuestions, selectedNewMaterial, selectedOldMaterial, ddlNewPercentage.SelectedIndex * 10)
 

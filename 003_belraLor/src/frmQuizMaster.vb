@@ -34,9 +34,11 @@ Public Class frmQuizMaster
         ' Reopens the quizmeet, quiz and question that were current when the program last closed.
         Dim lastFile As String = My.Settings.lastGeneratedQuizmeetFilename
         If lastFile <> "" AndAlso IO.File.Exists(lastFile) Then
+            Dim lastQuiz As Integer = My.Settings.lastQuizNumber
+            Dim lastQuestion As Integer = CInt(Val(My.Settings.lastQuestionNumber))
             Try
                 openQuizmeet(lastFile)
-                showQuestion(My.Settings.lastQuizNumber, CInt(Val(My.Settings.lastQuestionNumber)))
+                showQuestion(lastQuiz, lastQuestion)
             Catch ex As Exception
                 logException(ex)
             End Try
