@@ -5,4 +5,4 @@ cd "$(dirname "$0")"
 bash build.sh
 export MONO_IOMAP=all
 cd tests/bin/Debug/net48
-xvfb-run -a mono ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe Tests.dll
+xvfb-run -a mono ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe Tests.dll -noshadow

@@ -358,3 +358,67 @@ Public Class QuizRunTests
     End Sub
 
 End Class
+
+''' <summary>
+''' The update and bad-question jobs against the IXROVIO stand-in, on the port the program's
+''' config names.
+''' </summary>
+Public Class IxrovioTests
+
+    Private Shared Function startStandIn() As Process
+        Dim config As New Xml.XmlDocument
+        config.Load(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "belraLor.exe.config"))
+        Dim port = New Uri(config.SelectSingleNode("//client/endpoint/@address").Value).Port
+        Dim standIn = Process.Start(New ProcessStartInfo("mono", """" & IO.Path.Combine(repo, "stubs", "ixrovio", "bin", "Debug", "net48", "ixrovio.exe") & """ " & port) With {.UseShellExecute = False})
+        waitFor(Function()
+                    Try
+                        Using client As New Net.Sockets.TcpClient("127.0.0.1", port)
+                            Return True
+                        End Using
+                    Catch ex As Net.Sockets.SocketException
+                        Return False
+                    End Try
+                End Function)
+        Return standIn
+    End Function
+
+    <Fact> Sub UpdateFetchesAndClearsQuestionSets()
+        Dim folder = freshFolder()
+        For Each file In IO.Directory.GetFiles("resources")
+            IO.File.Delete(file)
+        Next
+        Dim update As New frmUpdate
+        update.Show()
+        Dim standIn = startStandIn()
+        Try
+            Assert.Empty(answeringDialogs(Sub() update.btnUpdate.PerformClick()))
+        Finally
+            standIn.Kill()
+            standIn.WaitForExit()
+        End Try
+        Assert.Equal({"material.material.JamesJude1.xml", "material.material.JamesJude2.xml"}, IO.Directory.GetFiles("resources").Select(Function(f) IO.Path.GetFileName(f)).OrderBy(Function(f) f).ToArray)
+        Dim varsity = update.tvPrograms.Nodes(0)
+        Assert.Equal({"James and Jude sample, revision 2", "James and Jude sample, revision 1"}, varsity.Nodes.Cast(Of TreeNode).Select(Function(n) n.Text).ToArray)
+        answeringDialogs(Sub() update.btnClear.PerformClick())
+        Assert.Empty(IO.Directory.GetFiles("resources"))
+        Assert.Equal(0, update.tvPrograms.Nodes(0).Nodes.Count)
+        ' With the stand-in stopped, the update says it can't reach the server.
+        Assert.Equal({"Internet connected?"}, answeringDialogs(Sub() update.btnUpdate.PerformClick()))
+        update.Close()
+    End Sub
+
+    <Fact> Sub SubmittedBadQuestionIsConfirmed()
+        freshFolder()
+        cDb.open()
+        updateMaterial("0", "./resources")
+        Dim logged = cDbBadQuestion.insert("sample", New cQmQuestion("Jude", "1", "3", "Who led them?", "The Lord", "", Nothing), "")
+        Dim standIn = startStandIn()
+        Try
+            Assert.Contains("Jude 1:3", New frmBadQuestion(logged).submit())
+        Finally
+            standIn.Kill()
+            standIn.WaitForExit()
+        End Try
+    End Sub
+
+End Class
