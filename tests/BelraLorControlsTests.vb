@@ -17,6 +17,11 @@ Public Class BelraLorControlsTests
     <Fact> Sub TriStateCheckingGivesGenerateSelection()
         freshFolder()
         Using frm As New frmGenerate(Nothing)
+            ' Unchecking a root clears all below it, whatever selection was saved.
+            For Each root As TreeNode In frm.tvNew.Nodes
+                root.Checked = False
+                frm.tvOld.Nodes(root.Name).Checked = False
+            Next
             Dim book As TreeNode = frm.tvNew.Nodes(0)
             Dim verse As TreeNode = book.Nodes(0).Nodes(0)
             Dim bookKeys As String = String.Join("", New cMaterial(cPrograms.program("Sr"), "./resources").books(0).chapters.SelectMany(Function(c) c.verses).Select(Function(v) v.key & ","))

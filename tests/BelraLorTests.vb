@@ -216,6 +216,25 @@ Public Class BelraLorTests
         Assert.True(IO.File.Exists(IO.Path.Combine("resources", "material.JamesJude1.xml")))
     End Sub
 
+    <Fact> Sub SavedSettingsKeepTheirValues()
+        freshFolder()
+        belraLor.My.MySettings.Default.lastQuizNumber = 1
+        belraLor.My.MySettings.Default.Save()
+        ' Mono keeps the tests' settings in a folder named after this assembly.
+        Dim file = IO.Directory.GetFiles(Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData), "user.config", IO.SearchOption.AllDirectories).Single(Function(f) f.Contains(IO.Path.DirectorySeparatorChar & "Tests_"))
+        ' A first start: every setting holds its default, and one is changed before saving.
+        IO.File.Delete(file)
+        Dim settings As New belraLor.My.MySettings
+        settings.lastQuizNumber = 3
+        settings.Save()
+        Dim written As New Xml.XmlDocument
+        written.Load(file)
+        Dim value = Function(name As String) written.SelectSingleNode("//setting[@name='" & name & "']/value").InnerText.Trim
+        Assert.Equal("3", value("lastQuizNumber"))
+        Assert.Equal("Quizzer", value("seatButtonLabelOccupied"))
+        Assert.Equal("True", value("stringIsClosedCircuit1"))
+    End Sub
+
     <Fact> Sub BuildsRtfFromSplitText()
         Assert.Equal({"Hi", ",", "", " ", "you"}, stripAndSplitText("Hi, you", False))
         Assert.Equal({"who", " ", "ran"}, stripAndSplitText("Who ran", True))
