@@ -83,15 +83,17 @@ Friend Module Desk
     End Sub
 
     ''' <summary>
-    ''' Runs a step, answering each modal dialog it opens with its OK, Save or Open button; returns
-    ''' the dialogs' captions.
+    ''' Runs a step, answering each modal dialog it opens with its OK, Save or Open button, after
+    ''' typing the file name, if one is given, into a file dialog; returns the dialogs' captions.
     ''' </summary>
-    Function answeringDialogs(ByVal stepToRun As Action) As List(Of String)
+    Function answeringDialogs(ByVal stepToRun As Action, Optional ByVal fileName As String = Nothing) As List(Of String)
         Dim captions As New List(Of String)
         Dim timer As New Timer With {.Interval = 300}
         AddHandler timer.Tick, Sub()
                                    For Each dialog As Form In Application.OpenForms.Cast(Of Form).Where(Function(f) f.Modal).ToList
                                        captions.Add(dialog.Text)
+                                       Dim nameBox = findControls(dialog).OfType(Of ComboBox).FirstOrDefault(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown)
+                                       If fileName IsNot Nothing AndAlso nameBox IsNot Nothing Then nameBox.Text = fileName
                                        Dim answer = findButton(dialog)
                                        If answer IsNot Nothing Then answer.PerformClick() Else dialog.Close()
                                    Next
@@ -103,12 +105,11 @@ Friend Module Desk
     End Function
 
     Private Function findButton(ByVal parent As Control) As Button
-        For Each child As Control In parent.Controls
-            If TypeOf child Is Button AndAlso {"OK", "Save", "Open"}.Contains(child.Text.Replace("&", "")) Then Return child
-            Dim found = findButton(child)
-            If found IsNot Nothing Then Return found
-        Next
-        Return Nothing
+        Return findControls(parent).OfType(Of Button).FirstOrDefault(Function(b) {"OK", "Save", "Open"}.Contains(b.Text.Replace("&", "")))
+    End Function
+
+    Private Function findControls(ByVal parent As Control) As IEnumerable(Of Control)
+        Return parent.Controls.Cast(Of Control).SelectMany(Function(child) {child}.Concat(findControls(child)))
     End Function
 
     Function light(ByVal seat As ctlSeat) As Label
@@ -204,8 +205,8 @@ Public Class BelraLorTests
         cDbTeam.insert("Eagles")
         settings.jumpWinnerLabel = "First up"
         settings.quizzerUpColor1st = Drawing.Color.FromArgb(1, 2, 3)
-        answeringDialogs(Sub() exportSettings())
-        Dim exported = IO.Directory.GetFiles(folder, "settings*").Single
+        Dim exported = IO.Path.Combine(folder, "settings.ixrovioQm")
+        answeringDialogs(Sub() exportSettings(), exported)
         cDbTeam.clear()
         settings.jumpWinnerLabel = "x"
         IO.File.Delete(IO.Path.Combine("resources", "material.JamesJude1.xml"))

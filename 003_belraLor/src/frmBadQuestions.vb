@@ -61,8 +61,9 @@ Public Class frmBadQuestions
     Private Sub lsvBadQuestions_ItemActivate(sender As Object, e As EventArgs) Handles lsvBadQuestions.ItemActivate
         'show the form
         Dim pq As cDbBadQuestion = lsvBadQuestions.FocusedItem.Tag
-        Dim frm As New frmBadQuestion(pq)
-        frm.ShowDialog()
+        Using frm As New frmBadQuestion(pq)
+            frm.ShowDialog()
+        End Using
     End Sub
 
     Private Sub lsvBadQuestions_ItemSelectionChanged(sender As Object, e As ListViewItemSelectionChangedEventArgs) Handles lsvBadQuestions.ItemSelectionChanged

@@ -306,16 +306,17 @@ Public Class frmQuizMaster
 #Region "Menus"
 
     Private Sub mnuFileOpen_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuFileOpen.Click
-        Dim ofd As New OpenFileDialog()
-        ofd.Filter = "Quizmeets (*.zip)|*.zip"
-        ofd.InitialDirectory = IO.Path.Combine(IO.Path.GetDirectoryName(Application.ExecutablePath), "quizzes")
-        ofd.Title = "Open quizmeet..."
-        If ofd.ShowDialog() <> DialogResult.OK Then Return
-        Try
-            openQuizmeet(ofd.FileName)
-        Catch ex As Exception
-            MsgBox(ex.Message, MsgBoxStyle.Critical, "Can't open the quizmeet")
-        End Try
+        Using ofd As New OpenFileDialog()
+            ofd.Filter = "Quizmeets (*.zip)|*.zip"
+            ofd.InitialDirectory = IO.Path.Combine(IO.Path.GetDirectoryName(Application.ExecutablePath), "quizzes")
+            ofd.Title = "Open quizmeet..."
+            If ofd.ShowDialog() <> DialogResult.OK Then Return
+            Try
+                openQuizmeet(ofd.FileName)
+            Catch ex As Exception
+                MsgBox(ex.Message, MsgBoxStyle.Critical, "Can't open the quizmeet")
+            End Try
+        End Using
     End Sub
 
     Private Sub mnuFileImportSettings_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuFileImportSettings.Click
@@ -335,13 +336,15 @@ Public Class frmQuizMaster
     End Sub
 
     Private Sub mnuToolsGenerate_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuToolsGenerate.Click
-        Dim frm As New frmGenerate(Me)
-        frm.ShowDialog()
+        Using frm As New frmGenerate(Me)
+            frm.ShowDialog()
+        End Using
     End Sub
 
     Private Sub mnuToolsUpdate_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuToolsUpdate.Click
-        Dim frm As New frmUpdate
-        frm.ShowDialog()
+        Using frm As New frmUpdate
+            frm.ShowDialog()
+        End Using
     End Sub
 
     Private Sub mnuToolsPracticeQuiz_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuToolsPracticeQuiz.Click
@@ -353,22 +356,25 @@ Public Class frmQuizMaster
     End Sub
 
     Private Sub mnuToolsSeat_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuToolsSeat.Click
-        Dim frm As New frmSeat(Me)
-        frm.ShowDialog()
+        Using frm As New frmSeat(Me)
+            frm.ShowDialog()
+        End Using
     End Sub
 
     Private Sub mnuToolsImportTeams_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuToolsImportTeams.Click
-        Dim ofd As New OpenFileDialog()
-        ofd.Filter = "Text files (*.txt)|*.txt|All files (*.*)|*.*"
-        ofd.Title = "Import teams..."
-        If ofd.ShowDialog() <> DialogResult.OK Then Return
-        cDbTeam.load(ofd.FileName)
+        Using ofd As New OpenFileDialog()
+            ofd.Filter = "Text files (*.txt)|*.txt|All files (*.*)|*.*"
+            ofd.Title = "Import teams..."
+            If ofd.ShowDialog() <> DialogResult.OK Then Return
+            cDbTeam.load(ofd.FileName)
+        End Using
         setTeamInfo()
     End Sub
 
     Private Sub mnuToolsBadQuestions_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuToolsBadQuestions.Click
-        Dim frm As New frmBadQuestions
-        frm.ShowDialog()
+        Using frm As New frmBadQuestions
+            frm.ShowDialog()
+        End Using
     End Sub
 
     Private Sub mnuToolsSaveBadQuestions_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuToolsSaveBadQuestions.Click
