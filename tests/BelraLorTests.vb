@@ -10,6 +10,10 @@ Imports belraLor
 ''' </summary>
 Friend Module Desk
     Friend ReadOnly repo As String = findRepo()
+    ''' <summary>
+    ''' The sample question sets, read where they stand.
+    ''' </summary>
+    Friend ReadOnly samples As String = IO.Path.Combine(repo, "stubs", "ixrovio", "material", "Sr")
     Friend padFile As String
 
     Private Function findRepo() As String
@@ -26,10 +30,13 @@ Friend Module Desk
         For Each xsd In {"dsTeam.xsd", "dsBadQuestion.xsd"}
             IO.File.Copy(IO.Path.Combine(repo, "003_belraLor", "src", xsd), IO.Path.Combine(folder, xsd))
         Next
-        For Each sample In IO.Directory.GetFiles(IO.Path.Combine(repo, "stubs", "ixrovio", "material", "Sr"))
+        For Each sample In IO.Directory.GetFiles(samples)
             IO.File.Copy(sample, IO.Path.Combine(folder, "resources", IO.Path.GetFileName(sample)))
         Next
         Environment.CurrentDirectory = folder
+        ' As the program starts (MyApplication.OnInitialize): no WinForms synchronization context.
+        WindowsFormsSynchronizationContext.AutoInstall = False
+        Threading.SynchronizationContext.SetSynchronizationContext(Nothing)
         padFile = IO.Path.Combine(folder, "pads.txt")
         IO.File.WriteAllText(padFile, "")
         Environment.SetEnvironmentVariable("IXROVIO_PADS", padFile)
@@ -389,16 +396,12 @@ Public Class IxrovioTests
         Dim config As New Xml.XmlDocument
         config.Load(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "belraLor.exe.config"))
         Dim port = New Uri(config.SelectSingleNode("//client/endpoint/@address").Value).Port
-        Dim standIn = Process.Start(New ProcessStartInfo("mono", """" & IO.Path.Combine(repo, "stubs", "ixrovio", "bin", "Debug", "net48", "ixrovio.exe") & """ " & port) With {.UseShellExecute = False})
-        waitFor(Function()
-                    Try
-                        Using client As New Net.Sockets.TcpClient("127.0.0.1", port)
-                            Return True
-                        End Using
-                    Catch ex As Net.Sockets.SocketException
-                        Return False
-                    End Try
-                End Function)
+        Dim standIn = Process.Start(New ProcessStartInfo("mono", """" & IO.Path.Combine(repo, "stubs", "ixrovio", "bin", "Debug", "net48", "ixrovio.exe") & """ " & port) With {.UseShellExecute = False, .RedirectStandardOutput = True})
+        ' Its first line says that it listens.
+        Dim listening As New Threading.ManualResetEvent(False)
+        AddHandler standIn.OutputDataReceived, Sub(sender, e) listening.Set()
+        standIn.BeginOutputReadLine()
+        listening.WaitOne(5000)
         Return standIn
     End Function
 

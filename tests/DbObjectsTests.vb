@@ -19,11 +19,7 @@ Public Class DbObjectsTests
     End Sub
 
     Private Shared Function reference(text As String) As cReference
-        Dim dir = AppDomain.CurrentDomain.BaseDirectory
-        Do Until IO.File.Exists(IO.Path.Combine(dir, "belraLor.sln"))
-            dir = IO.Path.GetDirectoryName(dir.TrimEnd(IO.Path.DirectorySeparatorChar))
-        Loop
-        Return New cReference(text, New cMaterial(cPrograms.program("Sr"), IO.Path.Combine(dir, "stubs", "ixrovio", "material", "Sr")))
+        Return New cReference(text, New cMaterial(cPrograms.program("Sr"), samples))
     End Function
 
     Private Shared Function newQuiz(Optional name As String = "Quiz 1") As cDbQuiz

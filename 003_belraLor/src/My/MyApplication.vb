@@ -8,6 +8,10 @@ Partial Class MyApplication
     Protected Overrides Function OnInitialize(ByVal commandLineArgs As System.Collections.ObjectModel.ReadOnlyCollection(Of String)) As Boolean
         ' Must be set before the base call shows the splash; 3000 ms is the minimum splash time.
         Me.MinimumSplashScreenDisplayTime = 3000
+        ' Mono's web service client, called on the UI thread, waits for replies that it routes through
+        ' the window's synchronization context, which is then blocked: the call hangs until its
+        ' timeout. Nothing here posts to that context, so WinForms doesn't install one.
+        WindowsFormsSynchronizationContext.AutoInstall = False
         Return MyBase.OnInitialize(commandLineArgs)
     End Function
 
