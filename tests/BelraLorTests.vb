@@ -91,9 +91,10 @@ Friend Module Desk
 
     ''' <summary>
     ''' Runs a step, answering each modal dialog it opens with its OK, Save or Open button, after
-    ''' typing the file name, if one is given, into a file dialog; returns the dialogs' captions.
+    ''' typing the file name, if one is given, into a file dialog, and filling it in, if told how;
+    ''' returns the dialogs' captions.
     ''' </summary>
-    Function answeringDialogs(ByVal stepToRun As Action, Optional ByVal fileName As String = Nothing) As List(Of String)
+    Function answeringDialogs(ByVal stepToRun As Action, Optional ByVal fileName As String = Nothing, Optional ByVal fill As Action(Of Form) = Nothing) As List(Of String)
         Dim captions As New List(Of String)
         Dim timer As New Timer With {.Interval = 300}
         AddHandler timer.Tick, Sub()
@@ -101,6 +102,7 @@ Friend Module Desk
                                        captions.Add(dialog.Text)
                                        Dim nameBox = findControls(dialog).OfType(Of ComboBox).FirstOrDefault(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown)
                                        If fileName IsNot Nothing AndAlso nameBox IsNot Nothing Then nameBox.Text = fileName
+                                       If fill IsNot Nothing Then fill(dialog)
                                        Dim answer = findButton(dialog)
                                        If answer IsNot Nothing Then answer.PerformClick() Else dialog.Close()
                                    Next
@@ -173,6 +175,27 @@ Public Class BelraLorTests
         Assert.Equal({True, True, False}, {settings.stringIsClosedCircuit1, settings.stringIsClosedCircuit2, settings.stringIsClosedCircuit3})
         Assert.Equal({False, False, True}, {settings.stringIsFromLeft1, settings.stringIsFromLeft2, settings.stringIsFromLeft3})
         seat.Close()
+        desk.Close()
+    End Sub
+
+    <Fact> Sub FirstQuizzerUpAfterReInit()
+        freshFolder()
+        Dim desk = openDesk()
+        desk.reInit()
+        pads("0 0 31 31 31 0", "0 0 31 27 31 0")
+        Assert.Equal(belraLor.My.MySettings.Default.quizzerUpColor1st, desk.team2.seat3.pnlBackground.BackColor)
+        Assert.Equal("3/Team 2", desk.lblJumpWinner.Text)
+        desk.Close()
+    End Sub
+
+    <Fact> Sub SeatSetupReachesPadsWhenClosed()
+        freshFolder()
+        Dim desk = openDesk()
+        ' String one, from the right, becomes Quiz Time: a set bit is a quizzer standing.
+        answeringDialogs(Sub() desk.mnuToolsSeat.PerformClick(), fill:=Sub(dialog) CType(dialog, frmSeat).ddlStringType1.SelectedIndex = 1)
+        pads("0 0 0 31 31 0", "0 0 1 31 31 0")
+        Assert.True(desk.team1.seat5.isJumpWinner)
+        Assert.False(desk.team1.seat1.isStanding)
         desk.Close()
     End Sub
 

@@ -29,6 +29,9 @@ Public Class frmQuizMaster
         _interface = New cInterface(_usbPort)
         lblJumpWinnerCaption.Text = My.Settings.jumpWinnerLabel
         lblJumpWinner.Text = ""
+        team1.init(_interface, cPad.eStringNumber.one, My.Settings.stringIsClosedCircuit1, My.Settings.stringIsFromLeft1)
+        team2.init(_interface, cPad.eStringNumber.two, My.Settings.stringIsClosedCircuit2, My.Settings.stringIsFromLeft2)
+        team3.init(_interface, cPad.eStringNumber.three, My.Settings.stringIsClosedCircuit3, My.Settings.stringIsFromLeft3)
         reInit()
         setTeamInfo()
         ' Reopens the quizmeet, quiz and question that were current when the program last closed.
@@ -47,10 +50,17 @@ Public Class frmQuizMaster
 
 #Region "Teams and pads"
 
+    ''' <summary>
+    ''' Applies the string settings to the pads the seats got at load; new pads would join the
+    ''' interface beside the old ones, which keep their places in the standing order.
+    ''' </summary>
     Public Sub reInit()
-        team1.init(_interface, cPad.eStringNumber.one, My.Settings.stringIsClosedCircuit1, My.Settings.stringIsFromLeft1)
-        team2.init(_interface, cPad.eStringNumber.two, My.Settings.stringIsClosedCircuit2, My.Settings.stringIsFromLeft2)
-        team3.init(_interface, cPad.eStringNumber.three, My.Settings.stringIsClosedCircuit3, My.Settings.stringIsFromLeft3)
+        team1.setIsClosedCircuit(My.Settings.stringIsClosedCircuit1)
+        team1.setIsStringIsFromLeft(My.Settings.stringIsFromLeft1)
+        team2.setIsClosedCircuit(My.Settings.stringIsClosedCircuit2)
+        team2.setIsStringIsFromLeft(My.Settings.stringIsFromLeft2)
+        team3.setIsClosedCircuit(My.Settings.stringIsClosedCircuit3)
+        team3.setIsStringIsFromLeft(My.Settings.stringIsFromLeft3)
         team1.updateDisplay()
         team2.updateDisplay()
         team3.updateDisplay()
@@ -359,6 +369,7 @@ Public Class frmQuizMaster
         Using frm As New frmSeat(Me)
             frm.ShowDialog()
         End Using
+        reInit()
     End Sub
 
     Private Sub mnuToolsImportTeams_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuToolsImportTeams.Click
