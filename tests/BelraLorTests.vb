@@ -228,6 +228,29 @@ Public Class BelraLorTests
         Assert.Equal("The rich visitor", saved.answerText)
     End Sub
 
+    <Fact> Sub BadQuestionsAreSavedToFlashDrives()
+        Dim folder = freshFolder()
+        ' Two flash drives plugged in, one not.
+        Dim drives = {"usbA", "usbB", "usbC"}.Select(Function(name) IO.Path.Combine(folder, name)).ToArray
+        IO.Directory.CreateDirectory(drives(0))
+        IO.Directory.CreateDirectory(drives(1))
+        Environment.SetEnvironmentVariable("IXROVIO_FLASH_DRIVES", String.Join(IO.Path.PathSeparator, drives))
+        Dim desk = openDesk()
+        cDbBadQuestion.insert("sample", New cQmQuestion("Jude", "1", "3", "Who led them?", "The Lord", "", Nothing), "answer is wrong")
+        ' Mono's message box keeps its text in a field of its own.
+        Dim messages As New List(Of String)
+        answeringDialogs(Sub() desk.mnuToolsSaveBadQuestions.PerformClick(), fill:=Sub(dialog) messages.Add(dialog.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(dialog)))
+        Environment.SetEnvironmentVariable("IXROVIO_FLASH_DRIVES", Nothing)
+        Assert.Equal({"Bad questions saved to 2 flash drive(s)."}, messages)
+        For Each drive In drives.Take(2)
+            Dim saved As New Data.DataSet
+            saved.ReadXml(IO.Path.Combine(drive, "dsBadQuestion_" & Environment.MachineName & ".xml"))
+            Assert.Equal("answer is wrong", saved.Tables("badQuestion").Rows.Cast(Of Data.DataRow).Single()("notes"))
+        Next
+        Assert.False(IO.Directory.Exists(drives(2)))
+        desk.Close()
+    End Sub
+
     <Fact> Sub ExportedSettingsAreImported()
         Dim folder = freshFolder()
         Dim settings = belraLor.My.MySettings.Default
