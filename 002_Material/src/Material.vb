@@ -251,11 +251,11 @@ Public Class cMaterial
     ''' <param name="list"></param>
     Public Sub shuffleList(ByRef list As IList)
         ' rnd must be assigned before any shuffle or generation, since no constructor sets it.
-        ' Next(i) returns 0 to i-1, so in one pass every element moves to an earlier slot. Lists
-        ' of 0 or 1 items are left unchanged.
+        ' Next(i + 1) returns 0 to i, so an element may also stay in its slot. Lists of 0 or 1
+        ' items are left unchanged.
         For loops As Integer = 1 To 3
             For i = 1 To list.Count - 1
-                Dim r = rnd.Next(i)
+                Dim r = rnd.Next(i + 1)
                 Dim t = list(i)
                 list(i) = list(r)
                 list(r) = t
@@ -476,19 +476,17 @@ Public Class cMaterial
             Dim bestShuffleScore As Integer = Integer.MaxValue
             ' The best of 20 shuffles is kept, scoring neighbouring pairs by same book (1), same
             ' chapter (2), same verse (3) and both quotes (4). The first shuffle is always kept
-            ' because the score starts at MaxValue. A quintile needs at least two questions for
-            ' questions(1).
+            ' because the score starts at MaxValue.
             For shuffleLoop = 1 To 20
                 shuffleList(theData.questions)
                 Dim score As Integer = 0
-                Dim q2 As cQuestion = theData.questions(1)
                 For s = 1 To theData.questions.Count - 1
                     Dim q1 = theData.questions(s)
+                    Dim q2 = theData.questions(s - 1)
                     If q1.verse.chapter.book Is q2.verse.chapter.book Then score += 1
                     If q1.verse.chapter Is q2.verse.chapter Then score += 2
                     If q1.verse Is q2.verse Then score += 3
                     If q1.isQuote And q2.isQuote Then score += 4
-                    q2 = q1
                 Next
                 If score < bestShuffleScore Then
                     bestShuffle.Clear()

@@ -72,14 +72,16 @@ Public Class cChapter
             ' aktuell nur den ersten Vers soll besonderer Behanldung unterliegen, daher wird dieser auch bei der
             'Rückgabe bevorzugt
             '------------------------------------------------------------------------------------------------------
+            Dim released = False
             For Each v In Me._verses.Values
                 ' Releases only the first question of each verse in enumeration order. Every verse
                 ' must hold at least one question here.
+                If v.questions(0).inUse Then released = True
                 v.questions(0).inUse = False
             Next
-            ' The recursive call repeats the reset until some verse of this age has an unused
-            ' first quote.
-            Return Me.stillAvailableQuoteVerses(age)
+            ' The recursive call looks again once the reset has released a question; when nothing
+            ' was in use, the empty result is returned.
+            If released Then Return Me.stillAvailableQuoteVerses(age)
         End If
         Return result.Values
     End Function
@@ -101,6 +103,7 @@ Public Class cChapter
             ' aktuell nur den ersten Vers soll besonderer Behanldung unterliegen, daher wird dieser auch bei der
             'Rückgabe bevorzugt
             '------------------------------------------------------------------------------------------------------
+            Dim released = False
             For Each v In Me._verses.Values
                 ' The first question of each verse keeps its inUse state; all later ones are
                 ' released.
@@ -109,13 +112,14 @@ Public Class cChapter
                     If first Then
                         first = False
                     Else
+                        If fr.inUse Then released = True
                         fr.inUse = False
                     End If
                 Next
             Next
-            ' The recursive call repeats the reset until some verse of this age has an unused
-            ' non-quote question.
-            Return Me.stillAvailableNonQuoteVerses(age)
+            ' The recursive call looks again once the reset has released a question; when nothing
+            ' was in use, the empty result is returned.
+            If released Then Return Me.stillAvailableNonQuoteVerses(age)
         End If
         Return result.Values
     End Function

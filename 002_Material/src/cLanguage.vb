@@ -71,7 +71,7 @@ Public Class cLanguages
                                                                                                  {"lead", New String() {"led"}},
                                                                                                  {"shine", New String() {"shone"}},
                                                                                                  {"forgive", New String() {"forgave"}},
-                                                                                                 {"forgave", New String() {"forgave"}},
+                                                                                                 {"forgave", New String() {"forgive"}},
                                                                                                  {"find", New String() {"found"}},
                                                                                                  {"lay", New String() {"laid"}},
                                                                                                  {"think", New String() {"thought"}},

@@ -54,14 +54,14 @@ Public Class cQuestion : Implements IEquatable(Of cQuestion), IComparable
     End Operator
 
 	''' <summary>
-	''' A quote always returns -1, placing itself before whatever it is compared with. Other
-	''' questions order by text using culture-sensitive String.Compare. obj must be a cQuestion.
+	''' A quote is placed before any question that is not a quote. Questions of the same kind
+	''' order by text using culture-sensitive String.Compare. obj must be a cQuestion.
 	''' </summary>
 	Public Function CompareTo(ByVal obj As Object) As Integer Implements IComparable.CompareTo
-		If (Me.isQuote) Then 
-			Return -1
+		Dim that As cQuestion = CType(obj, cQuestion)
+		If (Me.isQuote <> that.isQuote) Then
+			Return If(Me.isQuote, -1, 1)
 		Else
-			Dim that As cQuestion = CType(obj, cQuestion)
 			Return string.Compare(text, that.text)
 		End If
 	End Function
