@@ -147,6 +147,15 @@ Public Class BelraLorTests
         Assert.Equal(belraLor.My.MySettings.Default.quizzerUpColorNth, desk.team3.seat1.pnlBackground.BackColor)
         pads("0 0 31 31 0")
         Assert.Equal("", desk.lblJumpWinner.Text)
+        ' Escape cancels a seat label being typed, though hiding the box takes its focus away.
+        Dim seat = desk.team1.seat1
+        Dim label = seat.Controls.Find("lblText", True).Single
+        Dim text = label.Text
+        seat.txtText.Text = "Zq"
+        For Each raised In {"OnKeyPress", "OnLostFocus"}
+            GetType(Control).GetMethod(raised, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(seat.txtText, {If(raised = "OnKeyPress", New KeyPressEventArgs(ChrW(Keys.Escape)), EventArgs.Empty)})
+        Next
+        Assert.Equal(text, label.Text)
         desk.Close()
     End Sub
 
@@ -221,11 +230,17 @@ Public Class BelraLorTests
         updateMaterial("0", "./resources")
         Dim question As New cQmQuestion("James", "2", "3", "Who sat in the good place?", "The rich visitor", "", Nothing)
         cDbBadQuestion.insert(modMain.material.currentRevision.ToString, question, "answer is wrong")
+        ' A second one within the same second.
+        cDbBadQuestion.insert(modMain.material.currentRevision.ToString, question, "")
         reopenDb()
-        Dim saved = cDb.allBadQuestionsByTimeStamp.Values.Single
+        Assert.Equal(2, cDb.allBadQuestionsByTimeStamp.Count)
+        Dim saved = cDb.allBadQuestionsByTimeStamp.Values.First
         Assert.Same(modMain.material.book("James").chapter("2").verse("3"), saved.reference.verse)
         Assert.Equal("answer is wrong", saved.notes)
         Assert.Equal("The rich visitor", saved.answerText)
+        ' A program index past the list loads no material.
+        updateMaterial("9", "./resources")
+        Assert.Null(modMain.material)
     End Sub
 
     <Fact> Sub BadQuestionsAreSavedToFlashDrives()
@@ -267,6 +282,13 @@ Public Class BelraLorTests
         Assert.Equal("First up", settings.jumpWinnerLabel)
         Assert.Equal(Drawing.Color.FromArgb(1, 2, 3).ToArgb, settings.quizzerUpColor1st.ToArgb)
         Assert.Equal({"Eagles"}, cDb.allTeamsByName.Keys.ToArray)
+        Assert.True(IO.File.Exists(IO.Path.Combine("resources", "material.JamesJude1.xml")))
+        ' A settings file without a materials section keeps the question sets there are.
+        Dim withoutMaterials As New Xml.XmlDocument
+        withoutMaterials.Load(exported)
+        withoutMaterials.DocumentElement.RemoveChild(withoutMaterials.SelectSingleNode("ixrovio-QM/materials"))
+        withoutMaterials.Save(exported)
+        Assert.Contains("Settings Import Complete", answeringDialogs(Sub() importSettings(exported)))
         Assert.True(IO.File.Exists(IO.Path.Combine("resources", "material.JamesJude1.xml")))
     End Sub
 

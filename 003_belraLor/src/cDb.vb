@@ -18,7 +18,7 @@ Public Class cDb
     ''' its own file.
     ''' </summary>
     Friend Shared dsBadQuestionXmlPath As String = ".\dsBadQuestion_" & Environment.MachineName & ".xml"
-    Public Shared allBadQuestionsByTimeStamp As Dictionary(Of String, cDbBadQuestion) = New Dictionary(Of String, cDbBadQuestion)
+    Public Shared allBadQuestionsByTimeStamp As Dictionary(Of Date, cDbBadQuestion) = New Dictionary(Of Date, cDbBadQuestion)
 
     Public Shared Sub open()
         ' Teams are global, not per competition, so we don't use cope in their paths

@@ -118,6 +118,12 @@ Public Class ctlSeat
 
     Private Sub _pad_LightOrderChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles _pad.lightOrderChanged
         Try
+            ' Pad events can arrive off the UI thread; Invoke reruns this handler on it, so that
+            ' the listeners of lightChanged run there too.
+            If InvokeRequired Then
+                Invoke(New EventHandler(AddressOf _pad_LightOrderChanged), sender, e)
+                Exit Sub
+            End If
 
             updateLight()
 
@@ -169,6 +175,10 @@ Public Class ctlSeat
     ''' <param name="e"></param>
     Private Sub _pad_PossibleFoulChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles _pad.flashChanged
         Try
+            If InvokeRequired Then
+                Invoke(New EventHandler(AddressOf _pad_PossibleFoulChanged), sender, e)
+                Exit Sub
+            End If
             If _pad.flash Then
                 ' A flash during pre-reference shows Foul. A flash just after pre-reference shows
                 ' Error. Any other flash shows Flash.
@@ -195,6 +205,10 @@ Public Class ctlSeat
 
     Private Sub _pad_occupiedEmptyWarningChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles _pad.occupiedEmptyWarningChanged
         Try
+            If InvokeRequired Then
+                Invoke(New EventHandler(AddressOf _pad_occupiedEmptyWarningChanged), sender, e)
+                Exit Sub
+            End If
             If _pad.occupiedEmptyWarning Then
                 lblWarning.Visible = True
             Else
@@ -286,6 +300,8 @@ Public Class ctlSeat
                 txtText.Visible = False
                 e.Handled = True
             ElseIf e.KeyChar = Convert.ToChar(Keys.Escape) Then
+                ' Hiding the box raises LostFocus, which then keeps the label as it was.
+                txtText.Text = lblText.Text
                 txtText.Visible = False
                 e.Handled = True
             End If

@@ -13,12 +13,12 @@ Public Class frmSeat
         _parent = frmQuizMaster
 
         ' Assign tooltip to buttons 
-        Dim toolTip1 As New ToolTip()
+        Dim toolTip1 As New ToolTip(components)
         toolTip1.SetToolTip(chkStringFromRight1, "String feeds from right side")
         toolTip1.SetToolTip(chkStringFromRight2, "String feeds from right side")
         toolTip1.SetToolTip(chkStringFromRight3, "String feeds from right side")
 
-        toolTip1 = New ToolTip()
+        toolTip1 = New ToolTip(components)
         toolTip1.SetToolTip(chkStringFromLeft1, "String feeds from left side")
         toolTip1.SetToolTip(chkStringFromLeft2, "String feeds from left side")
         toolTip1.SetToolTip(chkStringFromLeft3, "String feeds from left side")

@@ -92,6 +92,7 @@ Public Class frmUpdate
             ' Ping first, so an unreachable service is reported on its own and the controls are
             ' re-enabled before leaving.
             service.ping()
+            service.Close()
         Catch ex As Exception
             MsgBox("Can'ty seem to contact the IXROVIO server." & vbCrLf & ex.Message, vbExclamation, "Internet connected?")
             tvPrograms.BackColor = Color.White
@@ -195,7 +196,7 @@ Public Class frmUpdate
             Dim nodeProgram As TreeNode = New TreeNode(program.name)
             ' Checked is set before the node is added to the tree, so AfterCheck does not fire
             ' here and overwrite the saved program list while the tree is only partly built.
-            nodeProgram.Checked = My.Settings.updatePrograms.Contains(program.code)
+            nodeProgram.Checked = ("," & My.Settings.updatePrograms & ",").Contains("," & program.code & ",")
             nodeProgram.Tag = program
             tvPrograms.Nodes.Add(nodeProgram)
 
@@ -219,7 +220,7 @@ Public Class frmUpdate
                 treeViewRemoveCheckboxes(tvPrograms, nodeRevision)
                 ' Revisions of programs that received files in the last update run are shown in
                 ' green. The list is reset at the start of each run.
-                If _updatedProgramCodes.Contains(program.code) Then
+                If ("," & _updatedProgramCodes & ",").Contains("," & program.code & ",") Then
                     nodeRevision.ForeColor = Color.FromArgb(0, 112, 0)
                 End If
 
@@ -281,6 +282,7 @@ Public Class frmUpdate
 
             End If
         Next
+        service.Close()
 
     End Sub
 

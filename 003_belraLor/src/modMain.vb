@@ -15,7 +15,7 @@ Module modMain
     ''' <summary>
     ''' Clears material first, so every early exit leaves material Nothing and materialHasQuestions
     ''' False. Here programCode is a numeric index into cPrograms.programs(), and a value CInt
-    ''' cannot convert exits quietly.
+    ''' cannot convert, or an index past the list, exits quietly.
     ''' </summary>
     Public Sub updateMaterial(ByVal programCode As String, ByVal searchPath As String)
         material = Nothing
@@ -28,6 +28,7 @@ Module modMain
         Catch ex As Exception
             Exit Sub
         End Try
+        If program Is Nothing Then Exit Sub
         Dim revisions As SortedList(Of Date, Material.cRevision) = Global.Material.cMaterial.revisions("material" & program.materialSuffix & ".*.xml", searchPath)
         If revisions.Count = 0 Then Exit Sub
         ' Revisions are keyed by date in ascending order, so the last key picks the newest file
@@ -815,21 +816,24 @@ Module modMain
             nodePath = "ixrovio-QM/generateOptions/updatePrograms"
             ExtractStringFromXmlNode(xmlDoc, nodePath, My.Settings.updatePrograms)
 
-            ' All local material*.xml files are deleted before any are written, so afterwards only
-            ' the imported ones remain. Each child of materials is written under its element name,
-            ' even if that name does not match material*.xml.
-            For Each fileInfo As IO.FileInfo In New IO.DirectoryInfo("./resources").GetFiles("material*.xml")
-                fileInfo.Delete()
-            Next
+            ' When the file holds a materials section, all local material*.xml files are deleted
+            ' before any are written, so afterwards only the imported ones remain. Each child of
+            ' materials is written under its element name, even if that name does not match
+            ' material*.xml. Without the section, the local files stay.
             Dim materials As Xml.XmlNode = xmlDoc.SelectSingleNode("ixrovio-QM/materials")
-            For Each materialNode As Xml.XmlNode In materials.ChildNodes
-                Dim contents As String = ""
-                nodePath = "ixrovio-QM/materials/" & materialNode.Name
-                ExtractStringFromXmlNode(xmlDoc, nodePath, contents)
-                Dim sw As IO.StreamWriter = My.Computer.FileSystem.OpenTextFileWriter("./resources/" & materialNode.Name, False)
-                sw.Write(contents)
-                sw.Close()
-            Next
+            If materials IsNot Nothing Then
+                For Each fileInfo As IO.FileInfo In New IO.DirectoryInfo("./resources").GetFiles("material*.xml")
+                    fileInfo.Delete()
+                Next
+                For Each materialNode As Xml.XmlNode In materials.ChildNodes
+                    Dim contents As String = ""
+                    nodePath = "ixrovio-QM/materials/" & materialNode.Name
+                    ExtractStringFromXmlNode(xmlDoc, nodePath, contents)
+                    Dim sw As IO.StreamWriter = My.Computer.FileSystem.OpenTextFileWriter("./resources/" & materialNode.Name, False)
+                    sw.Write(contents)
+                    sw.Close()
+                Next
+            End If
 
             ' Settings are saved only here. An exception earlier leaves values changed in memory
             ' but not saved, while team and file changes already made stay in place.

@@ -24,7 +24,8 @@ Partial Class MyApplication
 
     Public Sub logEvent(ByVal ex As System.Exception)
 
-        ' Any failure while logging is discarded, so this handler itself never throws.
+        ' A failure while logging sends the error to the trace listeners instead, so this handler
+        ' itself never throws.
         Try
 
             Dim objApplicationLog As New EventLog
@@ -43,9 +44,10 @@ Partial Class MyApplication
             Loop
             objApplicationLog.Source = "ixrovio-FenvaZo"
             objApplicationLog.WriteEntry(errDetails.ToString, EventLogEntryType.Error)
+            objApplicationLog.Dispose()
 
         Catch exc As System.Exception
-
+            Trace.WriteLine(ex.ToString)
         End Try
 
     End Sub
