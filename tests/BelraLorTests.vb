@@ -152,9 +152,9 @@ Public Class BelraLorTests
         Dim label = seat.Controls.Find("lblText", True).Single
         Dim text = label.Text
         seat.txtText.Text = "Zq"
-        For Each raised In {"OnKeyPress", "OnLostFocus"}
-            GetType(Control).GetMethod(raised, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(seat.txtText, {If(raised = "OnKeyPress", New KeyPressEventArgs(ChrW(Keys.Escape)), EventArgs.Empty)})
-        Next
+        Dim raise = Sub(name As String, args As EventArgs) GetType(Control).GetMethod(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(seat.txtText, {args})
+        raise("OnKeyPress", New KeyPressEventArgs(ChrW(Keys.Escape)))
+        raise("OnLostFocus", EventArgs.Empty)
         Assert.Equal(text, label.Text)
         desk.Close()
     End Sub
