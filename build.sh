@@ -15,5 +15,5 @@ fi
 dotnet restore belraLor.sln
 dotnet build belraLor.sln --no-restore
 # The user32 stand-in, beside the program and the tests (App.config maps user32 to it for Mono).
-cc -shared -fPIC -o 003_belraLor/src/bin/Debug/net48/libuser32.so stubs/user32/user32.c
-cp 003_belraLor/src/bin/Debug/net48/libuser32.so tests/bin/Debug/net48/
+cc -shared -fPIC -o belraLor/bin/Debug/net48/libuser32.so stubs/user32/user32.c
+cp belraLor/bin/Debug/net48/libuser32.so tests/bin/Debug/net48/

@@ -5,11 +5,11 @@
 set -e
 cd "$(dirname "$0")"
 bash build.sh
-port=$(sed -n 's|.*address="http://localhost:\([0-9]*\)/.*|\1|p' 003_belraLor/src/App.config)
+port=$(sed -n 's|.*address="http://localhost:\([0-9]*\)/.*|\1|p' belraLor/App.config)
 (cd stubs/ixrovio/bin/Debug/net48 && exec mono ixrovio.exe "$port") &
 stand_in=$!
 trap 'kill $stand_in' EXIT
-cd 003_belraLor/src/bin/Debug/net48
+cd belraLor/bin/Debug/net48
 export MONO_IOMAP=all IXROVIO_PADS="${IXROVIO_PADS:-$PWD/pads.txt}"
 touch "$IXROVIO_PADS"
 mono belraLor.exe

@@ -28,7 +28,7 @@ Friend Module Desk
         Dim folder = IO.Path.Combine(IO.Path.GetTempPath(), "belraLorTests", Guid.NewGuid.ToString("N"))
         IO.Directory.CreateDirectory(IO.Path.Combine(folder, "resources"))
         For Each xsd In {"dsTeam.xsd", "dsBadQuestion.xsd"}
-            IO.File.Copy(IO.Path.Combine(repo, "003_belraLor", "src", xsd), IO.Path.Combine(folder, xsd))
+            IO.File.Copy(IO.Path.Combine(repo, "belraLor", xsd), IO.Path.Combine(folder, xsd))
         Next
         For Each sample In IO.Directory.GetFiles(samples)
             IO.File.Copy(sample, IO.Path.Combine(folder, "resources", IO.Path.GetFileName(sample)))
