@@ -76,8 +76,8 @@ Public Class cMaterial
         xmlMaterial.LoadXml(texts)
         Dim revision As Date = Date.Parse(xmlMaterial.SelectNodes("/material").Item(0).Attributes("revision").Value)
         Dim name As String = xmlMaterial.SelectNodes("/material").Item(0).Attributes("name").Value
-        Dim isTextOnly As Boolean = IsNothing(xmlMaterial.SelectNodes("/material").Item(0).Attributes("textOnly"))
-        currentRevision = New cRevision("", name, revision, isTextOnly)
+        Dim hasQuestions As Boolean = IsNothing(xmlMaterial.SelectNodes("/material").Item(0).Attributes("textOnly"))
+        currentRevision = New cRevision("", name, revision, hasQuestions)
         newCommon(xmlMaterial)
     End Sub
 
@@ -154,13 +154,13 @@ Public Class cMaterial
     ''' <summary>
     ''' Shared method, does not need a cMaterial instance
     ''' </summary>
-    Public Shared Function revisions(ByVal materialBaseName As String, Optional ByVal path As String = "./") As SortedList(Of Date, cRevision)
+    Public Shared Function revisions(ByVal filenameSpec As String, Optional ByVal path As String = "./") As SortedList(Of Date, cRevision)
         ' Files that fail to load or lack the revision or name attribute are skipped silently. The
         ' same happens to a second file with an already-seen revision date, because Add throws
         ' inside the Try.
         Dim revisionList As New SortedList(Of Date, cRevision)
         Dim di As New IO.DirectoryInfo(path)
-        Dim files = di.GetFiles(materialBaseName)
+        Dim files = di.GetFiles(filenameSpec)
         For Each thisFile In files
             Dim xmlMaterial As Xml.XmlDocument = New Xml.XmlDocument
             xmlMaterial.XmlResolver = Nothing
@@ -168,8 +168,8 @@ Public Class cMaterial
                 xmlMaterial.Load(thisFile.FullName)
                 Dim revision As Date = Date.Parse(xmlMaterial.SelectNodes("/material").Item(0).Attributes("revision").Value)
                 Dim name As String = xmlMaterial.SelectNodes("/material").Item(0).Attributes("name").Value
-                Dim isTextOnly As Boolean = IsNothing(xmlMaterial.SelectNodes("/material").Item(0).Attributes("textOnly"))
-                Dim ver As New cRevision(thisFile.FullName, name, revision, isTextOnly)
+                Dim hasQuestions As Boolean = IsNothing(xmlMaterial.SelectNodes("/material").Item(0).Attributes("textOnly"))
+                Dim ver As New cRevision(thisFile.FullName, name, revision, hasQuestions)
                 revisionList.Add(ver.revision, ver)
             Catch ex As Exception
             End Try
@@ -461,7 +461,7 @@ Public Class cMaterial
                 meet(quintile) = New cQuintile(quiz, quintileIndex, questionsPerQuintile, CInt(quintileQuotes))
                 quintileQuotes -= CInt(quintileQuotes)
                 quintileIndex += 1
-            Loop Until quintileIndex > 4
+            Loop Until quintileIndex > quizSegments - 1
         Next
         quintileIndex = 0
         For Each chapter In chapters
@@ -471,18 +471,18 @@ Public Class cMaterial
             getChapterQuestions(meet, quintileIndex, quintileSkipCount, chapter, eMaterialAge.isNew)
         Next
         For i = 0 To meet.Count - 1
-            Dim theData = meet(i)
+            Dim quintile = meet(i)
             Dim bestShuffle As New List(Of cQuestion)
             Dim bestShuffleScore As Integer = Integer.MaxValue
             ' The best of 20 shuffles is kept, scoring neighbouring pairs by same book (1), same
             ' chapter (2), same verse (3) and both quotes (4). The first shuffle is always kept
             ' because the score starts at MaxValue.
             For shuffleLoop = 1 To 20
-                shuffleList(theData.questions)
+                shuffleList(quintile.questions)
                 Dim score As Integer = 0
-                For s = 1 To theData.questions.Count - 1
-                    Dim q1 = theData.questions(s)
-                    Dim q2 = theData.questions(s - 1)
+                For s = 1 To quintile.questions.Count - 1
+                    Dim q1 = quintile.questions(s)
+                    Dim q2 = quintile.questions(s - 1)
                     If q1.verse.chapter.book Is q2.verse.chapter.book Then score += 1
                     If q1.verse.chapter Is q2.verse.chapter Then score += 2
                     If q1.verse Is q2.verse Then score += 3
@@ -490,22 +490,20 @@ Public Class cMaterial
                 Next
                 If score < bestShuffleScore Then
                     bestShuffle.Clear()
-                    bestShuffle.AddRange(theData.questions)
+                    bestShuffle.AddRange(quintile.questions)
                     bestShuffleScore = score
                 End If
             Next
             ' bestShuffle is a separate list, so later shuffles of the old list cannot disturb the
             ' chosen order.
-            theData.questions = bestShuffle
+            quintile.questions = bestShuffle
         Next
 
         Dim lm As New List(Of List(Of cQuestion))
         For quiz = 0 To meetQuizCount - 1
             Dim lq As New List(Of cQuestion)
-            For segment As Integer = 0 To 4
-                Dim q = meetQuizCount * segment + quiz
-                Dim ql = meet(q).questions
-                lq.AddRange(ql)
+            For segment As Integer = 0 To quizSegments - 1
+                lq.AddRange(meet(meetQuizCount * segment + quiz).questions)
             Next
             lm.Add(lq)
         Next

@@ -45,10 +45,9 @@ Public Class cBook
         ' The number of the words of all verses of all chapters in the date of the given material
         ' will be required to add the same size questions per chapter in terms of wordcount
         '-----------------------------------------------------------------------------
-        For Each book In chapters()
-            ' The loop variable holds chapters. Each chapter contributes only the words of verses
-            ' with the given age.
-            wordCount += book.wordCount(age)
+        For Each chapter As cChapter In chapters()
+            ' Each chapter contributes only the words of verses with the given age.
+            wordCount += chapter.wordCount(age)
         Next
     End Function
     '----------------------------------------------------------------------------------------------------

@@ -40,14 +40,14 @@ Public Class cHashCode
     ''' digits, so the "00000" tail is reached only when digits exceeds 32. Output is uppercase, and
     ''' every caller lowercases it.
     ''' </summary>
-    Private Shared Function materialCode_hashString(ByVal s As String, ByVal digits As Integer) As String
-        Dim k As Byte()
+    Private Shared Function hashString(ByVal s As String, ByVal digits As Integer) As String
+        Dim hash As Byte()
         Using md5Hash As MD5 = MD5.Create()
-            k = md5Hash.ComputeHash(Encoding.UTF8.GetBytes(s))
+            hash = md5Hash.ComputeHash(Encoding.UTF8.GetBytes(s))
         End Using
 
         Dim sb As New StringBuilder
-        For Each b As Byte In k
+        For Each b As Byte In hash
             sb.Append(b.ToString("X2"))
         Next
         sb.Append("00000")
@@ -66,24 +66,24 @@ Public Class cHashCode
         ' A missing revision still gets a fixed two-character segment, so the layout stays 12
         ' characters.
         If (revision Is Nothing) Then
-            sb.Append(materialCode_hashString("--none--", 2).ToLower)
+            sb.Append(hashString("--none--", 2).ToLower)
         Else
-            sb.Append(materialCode_hashString(revision.name, 2).ToLower)
+            sb.Append(hashString(revision.name, 2).ToLower)
         End If
 
         ' Process the appropriate quiz count.
-        sb.Append(materialCode_hashString(quizzesPerMeet, 2).ToLower())
+        sb.Append(hashString(quizzesPerMeet, 2).ToLower())
         ' Process the appropriate question count.
-        sb.Append(materialCode_hashString(questionsPerQuiz, 2).ToLower())
+        sb.Append(hashString(questionsPerQuiz, 2).ToLower())
 
         ' Any difference in the key strings, or in how newPercent prints as text, changes the
         ' whole five-character material segment.
         Dim materialString As String = "np:" & newPercent & "new:" & newMaterialKeys & "old:" & oldMaterialKeys
         ' Encode material.
-        sb.Append(materialCode_hashString(materialString, 5).ToLower)
+        sb.Append(hashString(materialString, 5).ToLower)
 
         ' Compute and append a one digit checksum
-        sb.Append(materialCode_hashString(sb.ToString, 1).ToLower)
+        sb.Append(hashString(sb.ToString, 1).ToLower)
 
         ' Dashes go in only after the check digit is computed, because the validator strips them
         ' before rehashing. Inserting at 4 and then at 9 in the lengthened string gives three
@@ -107,7 +107,7 @@ Public Class cHashCode
         ' The check digit is tested before any field, so a mistyped code reports invalid rather
         ' than a wrong setting. Fields are then checked in order, and the first mismatch is the
         ' one reported.
-        If (Not materialCode_hashString(entered.Substring(0, 11), 1).ToLower = entered.Substring(11, 1)) Then
+        If (Not hashString(entered.Substring(0, 11), 1).ToLower = entered.Substring(11, 1)) Then
             Return materialProblem.invalid
         End If
 
@@ -142,7 +142,7 @@ Public Class cHashCode
         sb.Append(Hex((seed And quizHashMask)).ToLower.PadLeft(7, "0"))
 
         ' Get the checksum.
-        sb.Insert(0, materialCode_hashString(sb.ToString, 1).ToLower)
+        sb.Insert(0, hashString(sb.ToString, 1).ToLower)
 
         ' The dash is inserted after the check digit is prepended, so the first group is the check
         ' digit plus three seed digits.
@@ -160,7 +160,7 @@ Public Class cHashCode
 
         ' The check digit is the first character, hashed over the seven that follow. Anything
         ' after the eighth character is ignored.
-        If (Not materialCode_hashString(entered.Substring(1, 7), 1).ToLower = entered.Substring(0, 1)) Then
+        If (Not hashString(entered.Substring(1, 7), 1).ToLower = entered.Substring(0, 1)) Then
             Return materialProblem.invalid
         End If
 

@@ -314,7 +314,6 @@ Public Class cDbQuiz                                                'dbEvent.day
         dim dr as DataRow = dsEvent.Tables("quiz").NewRow
         dim id as string = getNewId()
 
-        dr = dsEvent.Tables("quiz").NewRow
         dr.Item("dayId") = day.id
         dr.Item("id") = id
         dr.Item("name") = QuizName
@@ -625,8 +624,7 @@ Public Class cDbBookChapter
         ' fails at the property read.
         Dim bookChapter As cDbBookChapter = obj
         ' This is a plain text comparison, not a numeric one, so "Acts 10" sorts before "Acts 2".
-        Dim rv As Integer = String.Compare(bookChapterName, bookChapter.bookChapterName)
-        Return rv
+        Return String.Compare(bookChapterName, bookChapter.bookChapterName)
     End Function
 
 
