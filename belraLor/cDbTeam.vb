@@ -60,22 +60,22 @@ Public Class cDbTeam
         Dim fileText = IO.File.ReadAllText(pathname)
         ' Works for CRLF or CR line ends; a file with LF-only line ends reads as one line.
         Dim lines = fileText.Replace(vbLf, "").Split(vbCr)
-        Dim firstLineOfFile As Boolean = True
+        Dim firstLineOfBlock As Boolean = True
         ' Each block of lines between blank lines gives one team: its first line is the name, and
         ' the rest of the block is ignored.
         For Each line In lines
             Dim s = line.Trim().Replace("  ", " ").Replace("""", "")
             If String.IsNullOrWhiteSpace(s) Then
-                firstLineOfFile = True
+                firstLineOfBlock = True
                 Continue For
             End If
-            If firstLineOfFile Then
+            If firstLineOfBlock Then
                 ' Duplicate names in the file are skipped.
                 If Not cDb.allTeamsByName.ContainsKey(s) Then
                     insert(s)
                 End If
             End If
-            firstLineOfFile = False
+            firstLineOfBlock = False
         Next
         cDb.teamSave()
 

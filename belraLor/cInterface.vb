@@ -19,10 +19,9 @@ Public Class cInterface
     Private _flash As Boolean
     Private _flashTime As DateTime
     ''' <summary>
-    ''' DateTime ticks are 100 ns, so 10,000,000 ticks gives a 1 second window for the
-    ''' first-standing flash.
+    ''' A 1 second window for the first-standing flash.
     ''' </summary>
-    Private _flashDelay As Long = 10000000
+    Private _flashDelay As Long = TimeSpan.TicksPerSecond
     Private WithEvents _flashTimer As New Timer
 
     Public Sub New(ByVal usbPort As UsbHidPort)
@@ -47,7 +46,7 @@ Public Class cInterface
         Else
             ' VB arrays are declared by upper bound, so data holds OutputReportLength bytes; every
             ' byte except 1 and 2 stays 0.
-            Dim size As Integer = CType(_usbPort.SpecifiedDevice, HIDDevice).OutputReportLength - 1
+            Dim size As Integer = _usbPort.SpecifiedDevice.OutputReportLength - 1
             Dim data(size) As Byte
             For i As Integer = 0 To size - 1
                 If i = 1 Then
@@ -94,16 +93,16 @@ Public Class cInterface
         ' Until the first report arrives, seat changes do nothing.
         If args Is Nothing Then Exit Sub
         For Each pad As cPad In _pads
-            Dim isOccupied As Boolean = False
+            Dim isStanding As Boolean = False
             If pad.isClosedCircuit = True Then
                 ' A pad is triggered when its bit is set, and closed-circuit pads invert that. For
                 ' example, string two reads data(3); with data(3) = 12 and pad four (8), 12 And 8
                 ' = 8, so an open-circuit pad is triggered and a closed-circuit pad is not.
-                isOccupied = Not (pad.number = (args.data(CInt(pad.stringNumber) + 1) And pad.number))
+                isStanding = Not (pad.number = (args.data(CInt(pad.stringNumber) + 1) And pad.number))
             Else
-                isOccupied = (pad.number = (args.data(CInt(pad.stringNumber) + 1) And pad.number))
+                isStanding = (pad.number = (args.data(CInt(pad.stringNumber) + 1) And pad.number))
             End If
-            setLightStatus(pad, isOccupied)
+            setLightStatus(pad, isStanding)
         Next
         onAfterDataReceived(EventArgs.Empty)
     End Sub
@@ -123,8 +122,7 @@ Public Class cInterface
                 pad.lightOrder = _standingPads.Count
             ElseIf _standingPads.Contains(pad) Then
                 'has just stopped standing on the pad, remove from the list
-                Dim flashFlag As Boolean = (Not _flash AndAlso _flashTime.Ticks > DateTime.Now.Ticks AndAlso _standingPads.IndexOf(pad) = 0)
-                If flashFlag Then
+                If Not _flash AndAlso _flashTime.Ticks > DateTime.Now.Ticks AndAlso _standingPads.IndexOf(pad) = 0 Then
                     _flashTimer.Stop()
                     _flash = True
                     _flashTimer.Tag = pad
@@ -132,7 +130,6 @@ Public Class cInterface
                     pad.flash = True
                 End If
 
-                Dim index As Integer = _standingPads.IndexOf(pad)
                 pad.lightOrder = 0
                 _standingPads.Remove(pad)
                 ' Renumber so the remaining positions stay 1..Count with no gaps; removing

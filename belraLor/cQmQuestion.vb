@@ -9,7 +9,7 @@ Public Class cQmQuestion
     Private _bookname As String
     Private _chapterName As String
     Private _verseName As String
-    Private _questionName As String
+    Private _questionText As String
     Private _answerText As String
     Private _verseText As String
     Private _wasRead As Boolean
@@ -17,11 +17,11 @@ Public Class cQmQuestion
     Private _question As Material.cQuestion
 
     Public Sub New(ByVal bookName As String, ByVal chapterName As String, ByVal verseName As String, _
-                   ByVal questionName As String, ByVal answerText As String, ByVal verseText As String, ByVal question As Material.cQuestion)
+                   ByVal questionText As String, ByVal answerText As String, ByVal verseText As String, ByVal question As Material.cQuestion)
         _bookname = bookName
         _chapterName = chapterName
         _verseName = verseName
-        _questionName = questionName
+        _questionText = questionText
         _answerText = answerText
         _verseText = verseText
         _wasRead = False
@@ -49,7 +49,7 @@ Public Class cQmQuestion
     Public ReadOnly Property questionText As String
         Get
             If _question Is Nothing = True Then
-                Return _questionName
+                Return _questionText
             Else
                 Return _question.text
             End If

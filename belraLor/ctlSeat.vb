@@ -28,8 +28,6 @@ Public Class ctlSeat
             _team = Me.Parent
             _padInterface = padInterface
 
-            lblText.Text = Me.text
-
             _pad = New cPad
             _pad.stringNumber = stringNumber
             _pad.number = padNumber
@@ -168,15 +166,14 @@ Public Class ctlSeat
     End Sub
 
     ''' <summary>
-    ''' must change _pad(x).lightOrder or cPadTeams.possibleFoul
-    ''' to change light state, then call updateLight
+    ''' cPad raises flashChanged when its flash changes; the light shows Foul, Error or Flash.
     ''' </summary>
     ''' <param name="sender"></param>
     ''' <param name="e"></param>
-    Private Sub _pad_PossibleFoulChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles _pad.flashChanged
+    Private Sub _pad_flashChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles _pad.flashChanged
         Try
             If InvokeRequired Then
-                Invoke(New EventHandler(AddressOf _pad_PossibleFoulChanged), sender, e)
+                Invoke(New EventHandler(AddressOf _pad_flashChanged), sender, e)
                 Exit Sub
             End If
             If _pad.flash Then

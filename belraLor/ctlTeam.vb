@@ -6,27 +6,27 @@ Public Class ctlTeam
     ''' _isClosedCircuit is stored before the seats are initialised, so each seat gets the same
     ''' value as the team.
     ''' </summary>
-    Public Sub init(ByVal usbHandler As cInterface, ByVal seatSet As cPad.eStringNumber, ByVal isClosedCircuit As Boolean, ByVal stringIsFromLeft As Boolean)
+    Public Sub init(ByVal usbHandler As cInterface, ByVal stringNumber As cPad.eStringNumber, ByVal isClosedCircuit As Boolean, ByVal stringIsFromLeft As Boolean)
         _isClosedCircuit = isClosedCircuit
         ' The pad order is mirrored: seat n gets pad 6-n when the string comes from the right, and
         ' seat 3 always gets pad three. setIsStringIsFromLeft must keep the same mapping.
         If stringIsFromLeft Then
             ' If this string is connected to the Left set of jacks then quizzer 1 answers from the Left set, quizzer 5 answers from the Right Set
-            seat1.init(usbHandler, seatSet, cPad.ePadFlags.one, "1", _isClosedCircuit)
-            seat2.init(usbHandler, seatSet, cPad.ePadFlags.two, "2", _isClosedCircuit)
-            seat3.init(usbHandler, seatSet, cPad.ePadFlags.three, "3", _isClosedCircuit)
-            seat4.init(usbHandler, seatSet, cPad.ePadFlags.four, "4", _isClosedCircuit)
-            seat5.init(usbHandler, seatSet, cPad.ePadFlags.five, "5", _isClosedCircuit)
+            seat1.init(usbHandler, stringNumber, cPad.ePadFlags.one, "1", _isClosedCircuit)
+            seat2.init(usbHandler, stringNumber, cPad.ePadFlags.two, "2", _isClosedCircuit)
+            seat3.init(usbHandler, stringNumber, cPad.ePadFlags.three, "3", _isClosedCircuit)
+            seat4.init(usbHandler, stringNumber, cPad.ePadFlags.four, "4", _isClosedCircuit)
+            seat5.init(usbHandler, stringNumber, cPad.ePadFlags.five, "5", _isClosedCircuit)
         Else
             ' If this string is connected to the Right  set of jacks then quizzer 1 answers from the Right set, quizzer 5 answers from the Left Set
-            seat1.init(usbHandler, seatSet, cPad.ePadFlags.five, "1", _isClosedCircuit)
-            seat2.init(usbHandler, seatSet, cPad.ePadFlags.four, "2", _isClosedCircuit)
-            seat3.init(usbHandler, seatSet, cPad.ePadFlags.three, "3", _isClosedCircuit)
-            seat4.init(usbHandler, seatSet, cPad.ePadFlags.two, "4", _isClosedCircuit)
-            seat5.init(usbHandler, seatSet, cPad.ePadFlags.one, "5", _isClosedCircuit)
+            seat1.init(usbHandler, stringNumber, cPad.ePadFlags.five, "1", _isClosedCircuit)
+            seat2.init(usbHandler, stringNumber, cPad.ePadFlags.four, "2", _isClosedCircuit)
+            seat3.init(usbHandler, stringNumber, cPad.ePadFlags.three, "3", _isClosedCircuit)
+            seat4.init(usbHandler, stringNumber, cPad.ePadFlags.two, "4", _isClosedCircuit)
+            seat5.init(usbHandler, stringNumber, cPad.ePadFlags.one, "5", _isClosedCircuit)
         End If
     End Sub
-    Private Sub seat_quizzerJumped(ByVal sender As ctlSeat) Handles seat1.lightChanged, seat2.lightChanged, seat3.lightChanged, seat4.lightChanged, seat5.lightChanged
+    Private Sub seat_lightChanged(ByVal sender As ctlSeat) Handles seat1.lightChanged, seat2.lightChanged, seat3.lightChanged, seat4.lightChanged, seat5.lightChanged
         ' The team is passed along so a listener knows which team's seat changed.
         RaiseEvent LightChanged(Me, sender)
     End Sub
@@ -41,8 +41,8 @@ Public Class ctlTeam
         seat1.setIsClosedCircuit(_isClosedCircuit)
         seat2.setIsClosedCircuit(_isClosedCircuit)
         seat3.setIsClosedCircuit(_isClosedCircuit)
-        seat4.setIsClosedCircuit(-isClosedCurcuit)
-        seat5.setIsClosedCircuit(-isClosedCurcuit)
+        seat4.setIsClosedCircuit(_isClosedCircuit)
+        seat5.setIsClosedCircuit(_isClosedCircuit)
     End Sub
     Public Sub setIsStringIsFromLeft(ByVal isStringFromLeft As Boolean)
         If isStringFromLeft Then
@@ -92,10 +92,10 @@ Public Class ctlTeam
             If _isInPreReference Then
                 Return False
             Else
-                ' Ticks / 1e7 gives seconds. For example, ending 3.2 s ago gives 32,000,000 ticks,
-                ' which is 3.2 s, so this returns True. If a pre-reference never ended, the time
+                ' For example, ending 3.2 s ago gives 32,000,000 ticks, which is 3.2 s, so this
+                ' returns True. If a pre-reference never ended, the time
                 ' since MinValue is huge and this returns False.
-                Return (Now - _preReferenceEnded).Ticks / 1.0E+07 < 5
+                Return (Now - _preReferenceEnded).Ticks / TimeSpan.TicksPerSecond < 5
             End If
         End Get
     End Property

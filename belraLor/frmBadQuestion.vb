@@ -4,21 +4,21 @@ Imports belraLor.wsvcIxrovio
 ''' Shows one logged bad question, read-only, and submits it to IXROVIO.
 ''' </summary>
 Public Class frmBadQuestion
-    Private _pq As cDbBadQuestion
+    Private _badQuestion As cDbBadQuestion
 
-    Public Sub New(pq As cDbBadQuestion)
+    Public Sub New(badQuestion As cDbBadQuestion)
 
         ' This call is required by the designer.
         InitializeComponent()
 
         ' Add any initialization after the InitializeComponent() call.
-        _pq = pq
-        txtTimestamp.Text = pq.timestamp.ToString
-        txtQuestionSetName.Text = pq.questionSetName
-        txtReference.Text = pq.reference.ToString
-        txtQuestion.Text = pq.questionText
-        txtAnswer.Text = pq.answerText
-        txtNotes.Text = pq.notes
+        _badQuestion = badQuestion
+        txtTimestamp.Text = badQuestion.timestamp.ToString
+        txtQuestionSetName.Text = badQuestion.questionSetName
+        txtReference.Text = badQuestion.reference.ToString
+        txtQuestion.Text = badQuestion.questionText
+        txtAnswer.Text = badQuestion.answerText
+        txtNotes.Text = badQuestion.notes
     End Sub
 
     ''' <summary>
@@ -26,7 +26,7 @@ Public Class frmBadQuestion
     ''' </summary>
     Friend Function submit() As String
         Dim service As New wsvcIxrovioSoapClient
-        Return service.submitBadQuestion(_pq.timestamp, _pq.questionSetName, _pq.reference.ToString, _pq.questionText, _pq.answerText, _pq.notes)
+        Return service.submitBadQuestion(_badQuestion.timestamp, _badQuestion.questionSetName, _badQuestion.reference.ToString, _badQuestion.questionText, _badQuestion.answerText, _badQuestion.notes)
     End Function
 
     Private Sub btnSubmit_Click(sender As Object, e As EventArgs) Handles btnSubmit.Click

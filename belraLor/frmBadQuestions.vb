@@ -22,8 +22,8 @@ Public Class frmBadQuestions
         ' Keys are walked in reverse, so groups are added in reverse key order, each day only once
         ' at its first sighting.
         For Each d As Date In cDb.allBadQuestionsByTimeStamp.Keys.Reverse
-            Dim pq As cDbBadQuestion = cDb.allBadQuestionsByTimeStamp(d)
-            Dim day As String = pq.timestamp.ToLongDateString
+            Dim badQuestion As cDbBadQuestion = cDb.allBadQuestionsByTimeStamp(d)
+            Dim day As String = badQuestion.timestamp.ToLongDateString
             If Not days.Contains(day) Then
                 days.Add(day)
             End If
@@ -37,14 +37,14 @@ Public Class frmBadQuestions
 
             ' Every group rescans all entries; within a group, rows keep forward key order.
             For Each d As Date In cDb.allBadQuestionsByTimeStamp.Keys
-                Dim pq As cDbBadQuestion = cDb.allBadQuestionsByTimeStamp(d)
+                Dim badQuestion As cDbBadQuestion = cDb.allBadQuestionsByTimeStamp(d)
                 ' A row joins a group only when its long date string equals the group name, so
                 ' both must use the same format.
-                If (pq.timestamp.ToLongDateString.ToString() = grp.Name) Then
+                If (badQuestion.timestamp.ToLongDateString = grp.Name) Then
                     Dim itm As New ListViewItem(New String() _
-                                            {pq.timestamp.ToLongTimeString, pq.questionSetName,
-                                             pq.reference.ToString, pq.questionText & " " & pq.answerText, pq.notes})
-                    itm.Tag = pq
+                                            {badQuestion.timestamp.ToLongTimeString, badQuestion.questionSetName,
+                                             badQuestion.reference.ToString, badQuestion.questionText & " " & badQuestion.answerText, badQuestion.notes})
+                    itm.Tag = badQuestion
                     itm.Checked = True
                     itm.Group = grp
                     lsvBadQuestions.Items.Add(itm)
@@ -60,8 +60,8 @@ Public Class frmBadQuestions
 
     Private Sub lsvBadQuestions_ItemActivate(sender As Object, e As EventArgs) Handles lsvBadQuestions.ItemActivate
         'show the form
-        Dim pq As cDbBadQuestion = lsvBadQuestions.FocusedItem.Tag
-        Using frm As New frmBadQuestion(pq)
+        Dim badQuestion As cDbBadQuestion = lsvBadQuestions.FocusedItem.Tag
+        Using frm As New frmBadQuestion(badQuestion)
             frm.ShowDialog()
         End Using
     End Sub

@@ -30,21 +30,21 @@ Partial Class frmSeat
         Me.chkStringFromRight1 = New System.Windows.Forms.CheckBox()
         Me.ddlStringType1 = New System.Windows.Forms.ComboBox()
         Me.lblSeatType1 = New System.Windows.Forms.Label()
-        Me.lbleStringDirection1 = New System.Windows.Forms.Label()
+        Me.lblStringDirection1 = New System.Windows.Forms.Label()
         Me.lblString2 = New System.Windows.Forms.Label()
         Me.Panel1 = New System.Windows.Forms.Panel()
         Me.chkStringFromLeft2 = New System.Windows.Forms.CheckBox()
         Me.chkStringFromRight2 = New System.Windows.Forms.CheckBox()
         Me.ddlStringType2 = New System.Windows.Forms.ComboBox()
         Me.lblStringType2 = New System.Windows.Forms.Label()
-        Me.lbleStringDirection2 = New System.Windows.Forms.Label()
+        Me.lblStringDirection2 = New System.Windows.Forms.Label()
         Me.lblString3 = New System.Windows.Forms.Label()
         Me.Panel2 = New System.Windows.Forms.Panel()
         Me.chkStringFromLeft3 = New System.Windows.Forms.CheckBox()
         Me.chkStringFromRight3 = New System.Windows.Forms.CheckBox()
         Me.ddlStringType3 = New System.Windows.Forms.ComboBox()
         Me.lblStringType3 = New System.Windows.Forms.Label()
-        Me.lbleStringDirection3 = New System.Windows.Forms.Label()
+        Me.lblStringDirection3 = New System.Windows.Forms.Label()
         Me.lstTeamNames = New System.Windows.Forms.ListBox()
         Me.lblTeamNames = New System.Windows.Forms.Label()
         Me.Panel3 = New System.Windows.Forms.Panel()
@@ -83,7 +83,7 @@ Partial Class frmSeat
         Me.Panel.Controls.Add(Me.chkStringFromRight1)
         Me.Panel.Controls.Add(Me.ddlStringType1)
         Me.Panel.Controls.Add(Me.lblSeatType1)
-        Me.Panel.Controls.Add(Me.lbleStringDirection1)
+        Me.Panel.Controls.Add(Me.lblStringDirection1)
         Me.Panel.Location = New System.Drawing.Point(10, 26)
         Me.Panel.Name = "Panel"
         Me.Panel.Size = New System.Drawing.Size(193, 145)
@@ -131,15 +131,15 @@ Partial Class frmSeat
         Me.lblSeatType1.TabIndex = 0
         Me.lblSeatType1.Text = "Pad Type"
         '
-        'lbleStringDirection1
+        'lblStringDirection1
         '
-        Me.lbleStringDirection1.AutoSize = True
-        Me.lbleStringDirection1.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.lbleStringDirection1.Location = New System.Drawing.Point(13, 17)
-        Me.lbleStringDirection1.Name = "lbleStringDirection1"
-        Me.lbleStringDirection1.Size = New System.Drawing.Size(118, 20)
-        Me.lbleStringDirection1.TabIndex = 0
-        Me.lbleStringDirection1.Text = "String Direction"
+        Me.lblStringDirection1.AutoSize = True
+        Me.lblStringDirection1.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lblStringDirection1.Location = New System.Drawing.Point(13, 17)
+        Me.lblStringDirection1.Name = "lblStringDirection1"
+        Me.lblStringDirection1.Size = New System.Drawing.Size(118, 20)
+        Me.lblStringDirection1.TabIndex = 0
+        Me.lblStringDirection1.Text = "String Direction"
         '
         'lblString2
         '
@@ -160,7 +160,7 @@ Partial Class frmSeat
         Me.Panel1.Controls.Add(Me.chkStringFromRight2)
         Me.Panel1.Controls.Add(Me.ddlStringType2)
         Me.Panel1.Controls.Add(Me.lblStringType2)
-        Me.Panel1.Controls.Add(Me.lbleStringDirection2)
+        Me.Panel1.Controls.Add(Me.lblStringDirection2)
         Me.Panel1.Location = New System.Drawing.Point(231, 26)
         Me.Panel1.Name = "Panel1"
         Me.Panel1.Size = New System.Drawing.Size(193, 145)
@@ -207,15 +207,15 @@ Partial Class frmSeat
         Me.lblStringType2.TabIndex = 0
         Me.lblStringType2.Text = "Pad Type"
         '
-        'lbleStringDirection2
+        'lblStringDirection2
         '
-        Me.lbleStringDirection2.AutoSize = True
-        Me.lbleStringDirection2.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.lbleStringDirection2.Location = New System.Drawing.Point(13, 17)
-        Me.lbleStringDirection2.Name = "lbleStringDirection2"
-        Me.lbleStringDirection2.Size = New System.Drawing.Size(118, 20)
-        Me.lbleStringDirection2.TabIndex = 0
-        Me.lbleStringDirection2.Text = "String Direction"
+        Me.lblStringDirection2.AutoSize = True
+        Me.lblStringDirection2.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lblStringDirection2.Location = New System.Drawing.Point(13, 17)
+        Me.lblStringDirection2.Name = "lblStringDirection2"
+        Me.lblStringDirection2.Size = New System.Drawing.Size(118, 20)
+        Me.lblStringDirection2.TabIndex = 0
+        Me.lblStringDirection2.Text = "String Direction"
         '
         'lblString3
         '
@@ -236,7 +236,7 @@ Partial Class frmSeat
         Me.Panel2.Controls.Add(Me.chkStringFromRight3)
         Me.Panel2.Controls.Add(Me.ddlStringType3)
         Me.Panel2.Controls.Add(Me.lblStringType3)
-        Me.Panel2.Controls.Add(Me.lbleStringDirection3)
+        Me.Panel2.Controls.Add(Me.lblStringDirection3)
         Me.Panel2.Location = New System.Drawing.Point(452, 26)
         Me.Panel2.Name = "Panel2"
         Me.Panel2.Size = New System.Drawing.Size(193, 145)
@@ -283,15 +283,15 @@ Partial Class frmSeat
         Me.lblStringType3.TabIndex = 0
         Me.lblStringType3.Text = "Pad Type"
         '
-        'lbleStringDirection3
+        'lblStringDirection3
         '
-        Me.lbleStringDirection3.AutoSize = True
-        Me.lbleStringDirection3.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.lbleStringDirection3.Location = New System.Drawing.Point(13, 17)
-        Me.lbleStringDirection3.Name = "lbleStringDirection3"
-        Me.lbleStringDirection3.Size = New System.Drawing.Size(118, 20)
-        Me.lbleStringDirection3.TabIndex = 0
-        Me.lbleStringDirection3.Text = "String Direction"
+        Me.lblStringDirection3.AutoSize = True
+        Me.lblStringDirection3.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lblStringDirection3.Location = New System.Drawing.Point(13, 17)
+        Me.lblStringDirection3.Name = "lblStringDirection3"
+        Me.lblStringDirection3.Size = New System.Drawing.Size(118, 20)
+        Me.lblStringDirection3.TabIndex = 0
+        Me.lblStringDirection3.Text = "String Direction"
         '
         'lstTeamNames
         '
@@ -452,7 +452,7 @@ Partial Class frmSeat
     End Sub
     Private WithEvents lblString1 As System.Windows.Forms.Label
     Friend WithEvents Panel As System.Windows.Forms.Panel
-    Friend WithEvents lbleStringDirection1 As System.Windows.Forms.Label
+    Friend WithEvents lblStringDirection1 As System.Windows.Forms.Label
     Friend WithEvents lblSeatType1 As System.Windows.Forms.Label
     Friend WithEvents ddlStringType1 As System.Windows.Forms.ComboBox
     Friend WithEvents chkStringFromLeft1 As System.Windows.Forms.CheckBox
@@ -463,14 +463,14 @@ Partial Class frmSeat
     Friend WithEvents chkStringFromRight2 As System.Windows.Forms.CheckBox
     Friend WithEvents ddlStringType2 As System.Windows.Forms.ComboBox
     Friend WithEvents lblStringType2 As System.Windows.Forms.Label
-    Friend WithEvents lbleStringDirection2 As System.Windows.Forms.Label
+    Friend WithEvents lblStringDirection2 As System.Windows.Forms.Label
     Private WithEvents lblString3 As System.Windows.Forms.Label
     Friend WithEvents Panel2 As System.Windows.Forms.Panel
     Friend WithEvents chkStringFromLeft3 As System.Windows.Forms.CheckBox
     Friend WithEvents chkStringFromRight3 As System.Windows.Forms.CheckBox
     Friend WithEvents ddlStringType3 As System.Windows.Forms.ComboBox
     Friend WithEvents lblStringType3 As System.Windows.Forms.Label
-    Friend WithEvents lbleStringDirection3 As System.Windows.Forms.Label
+    Friend WithEvents lblStringDirection3 As System.Windows.Forms.Label
     Friend WithEvents lstTeamNames As ListBox
     Private WithEvents lblTeamNames As Label
     Friend WithEvents Panel3 As Panel

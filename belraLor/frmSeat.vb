@@ -292,9 +292,9 @@ Public Class frmSeat
         If _parent.interfaceDeviceNotFound Then setWizardState(wizardState.intro) : Exit Sub
         Select Case _currentState
             Case wizardState.allQuizzersUp
-                Dim team1IsStanding As Boolean = False
-                Dim team2IsStanding As Boolean = False
-                Dim team3IsStanding As Boolean = False
+                Dim string1Detected As Boolean = False
+                Dim string2Detected As Boolean = False
+                Dim string3Detected As Boolean = False
 
                 Dim string1On As Boolean
                 Dim string1Off As Boolean
@@ -307,7 +307,7 @@ Public Class frmSeat
                 ' leaves behind. All seats reading standing keeps Acme. All reading seated
                 ' switches to Quiz Time. Any mixed reading waits for a later tick.
                 If lblWizard.Text.Contains("ONE") Then
-                    team1IsStanding = True
+                    string1Detected = True
                 Else
                     string1On = stringIsAllOn(_parent.team1)
                     string1Off = stringIsAllOff(_parent.team1)
@@ -324,7 +324,7 @@ Public Class frmSeat
                 End If
 
                 If lblWizard.Text.Contains("TWO") Then
-                    team2IsStanding = True
+                    string2Detected = True
                 Else
                     string2On = stringIsAllOn(_parent.team2)
                     string2Off = stringIsAllOff(_parent.team2)
@@ -341,7 +341,7 @@ Public Class frmSeat
                 End If
 
                 If lblWizard.Text.Contains("THREE") Then
-                    team3IsStanding = True
+                    string3Detected = True
                 Else
                     string3On = stringIsAllOn(_parent.team3)
                     string3Off = stringIsAllOff(_parent.team3)
@@ -359,34 +359,34 @@ Public Class frmSeat
 
                 ' Moving to the next state replaces the label text, which removes the
                 ' ONE/TWO/THREE markers so the direction phase starts with no string detected.
-                If team1IsStanding And team2IsStanding And team3IsStanding Then
+                If string1Detected And string2Detected And string3Detected Then
                     setWizardState(wizardState.quizzer1)
                 End If
             Case wizardState.quizzer1
-                Dim team1IsStanding As Boolean = False
-                Dim team2IsStanding As Boolean = False
-                Dim team3IsStanding As Boolean = False
+                Dim string1Detected As Boolean = False
+                Dim string2Detected As Boolean = False
+                Dim string3Detected As Boolean = False
 
-                Dim string1Down As Boolean
-                Dim string1Up As Boolean
-                Dim string2Down As Boolean
-                Dim string2Up As Boolean
-                Dim string3Down As Boolean
-                Dim string3Up As Boolean
+                Dim string1SeatOneDown As Boolean
+                Dim string1SeatFiveDown As Boolean
+                Dim string2SeatOneDown As Boolean
+                Dim string2SeatFiveDown As Boolean
+                Dim string3SeatOneDown As Boolean
+                Dim string3SeatFiveDown As Boolean
 
                 ' The branches assume the directions Reset leaves: string 1 right-to-left, strings
                 ' 2 and 3 left-to-right. Seat 1 reading down confirms that default. Seat 5 reading
                 ' down means the string runs the other way, so its setting is flipped. Changing
                 ' the defaults in btnReset_Click requires changing these branches.
                 If lblWizard.Text.Contains("ONE") Then
-                    team1IsStanding = True
+                    string1Detected = True
                 Else
-                    string1Down = stringSeatOneDown(_parent.team1)
-                    string1Up = stringSeatFiveDown(_parent.team1)
-                    If string1Down Then
+                    string1SeatOneDown = stringSeatOneDown(_parent.team1)
+                    string1SeatFiveDown = stringSeatFiveDown(_parent.team1)
+                    If string1SeatOneDown Then
                         lblWizard.Text &= vbCrLf & "String ONE is RIGHT-TO-LEFT"
                         Exit Select
-                    ElseIf string1Up Then
+                    ElseIf string1SeatFiveDown Then
                         My.Settings.stringIsFromLeft1 = True
                         updateSeatWidgets()
                         _parent.reInit()
@@ -396,14 +396,14 @@ Public Class frmSeat
                 End If
 
                 If lblWizard.Text.Contains("TWO") Then
-                    team2IsStanding = True
+                    string2Detected = True
                 Else
-                    string2Down = stringSeatOneDown(_parent.team2)
-                    string2Up = stringSeatFiveDown(_parent.team2)
-                    If string2Down Then
+                    string2SeatOneDown = stringSeatOneDown(_parent.team2)
+                    string2SeatFiveDown = stringSeatFiveDown(_parent.team2)
+                    If string2SeatOneDown Then
                         lblWizard.Text &= vbCrLf & "String TWO is LEFT-TO-RIGHT"
                         Exit Select
-                    ElseIf string2Up Then
+                    ElseIf string2SeatFiveDown Then
                         My.Settings.stringIsFromLeft2 = False
                         updateSeatWidgets()
                         _parent.reInit()
@@ -413,14 +413,14 @@ Public Class frmSeat
                 End If
 
                 If lblWizard.Text.Contains("THREE") Then
-                    team3IsStanding = True
+                    string3Detected = True
                 Else
-                    string3Down = stringSeatOneDown(_parent.team3)
-                    string3Up = stringSeatFiveDown(_parent.team3)
-                    If string3Down Then
+                    string3SeatOneDown = stringSeatOneDown(_parent.team3)
+                    string3SeatFiveDown = stringSeatFiveDown(_parent.team3)
+                    If string3SeatOneDown Then
                         lblWizard.Text &= vbCrLf & "String THREE is LEFT-TO-RIGHT"
                         Exit Select
-                    ElseIf string3Up Then
+                    ElseIf string3SeatFiveDown Then
                         My.Settings.stringIsFromLeft3 = False
                         updateSeatWidgets()
                         _parent.reInit()
@@ -429,17 +429,17 @@ Public Class frmSeat
                     End If
                 End If
 
-                If team1IsStanding And team2IsStanding And team3IsStanding Then
+                If string1Detected And string2Detected And string3Detected Then
                     setWizardState(wizardState.done)
                 End If
         End Select
     End Sub
 
     ''' <summary>
-    ''' This handles TextChanged, not Click. In the two detection states every change to the label
-    ''' holds the UI thread for 250 ms, including the text set on entering the state.
+    ''' In the two detection states every change to the label holds the UI thread for 250 ms,
+    ''' including the text set on entering the state.
     ''' </summary>
-    Private Sub lblWizard_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblWizard.TextChanged
+    Private Sub lblWizard_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblWizard.TextChanged
         If _currentState = wizardState.allQuizzersUp Or _currentState = wizardState.quizzer1 Then Threading.Thread.Sleep(250)
     End Sub
 

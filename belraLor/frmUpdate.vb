@@ -232,8 +232,8 @@ Public Class frmUpdate
                 treeViewRemoveCheckboxes(tvPrograms, nodeRevNum)
 
                 ' Create a node to display the revision's creation date
-                Dim dtNow As DateTime = IO.File.GetCreationTime(revision.filePath)
-                Dim nodeAge As TreeNode = New TreeNode("Download date: " & dtNow)
+                Dim dtCreated As DateTime = IO.File.GetCreationTime(revision.filePath)
+                Dim nodeAge As TreeNode = New TreeNode("Download date: " & dtCreated)
                 nodeAge.NodeFont = New System.Drawing.Font(tvPrograms.Font.FontFamily, 8.25)
                 nodeRevision.Nodes.Add(nodeAge)
                 treeViewRemoveCheckboxes(tvPrograms, nodeAge)

@@ -118,16 +118,16 @@ Module modMain
         If wasRead Then result.Append("\strike0 ")
         result.Append(" ")
 
-        Dim resetBuildingVerse As Boolean = False
+        Dim skipNextQuestionMark As Boolean = False
         Dim needsAlternateColor As Boolean = False
 
         For Each piece As String In pieces
             ' A "?" piece after a bracket is dropped because the bracket case has already written
             ' one. The flag stays set until the next "?" piece, however many pieces come between,
             ' and only that one piece is dropped.
-            If piece = "?" And resetBuildingVerse Then
+            If piece = "?" And skipNextQuestionMark Then
                 piece = ""
-                resetBuildingVerse = False
+                skipNextQuestionMark = False
             End If
             If piece = " " Then
                 result.Append(piece)
@@ -167,12 +167,12 @@ Module modMain
                 result.Length -= 1
                 result.Append("?\cf4 ")
                 needsAlternateColor = True
-                resetBuildingVerse = True
+                skipNextQuestionMark = True
 
             ElseIf piece = "]" Then
                 result.Append("?\cf1 ")
                 needsAlternateColor = False
-                resetBuildingVerse = True
+                skipNextQuestionMark = True
 
 
             ElseIf piece = "OR" Then
@@ -710,9 +710,9 @@ Module modMain
             ' names must be valid XML element names or CreateElement throws.
             For Each fileInfo As IO.FileInfo In New IO.DirectoryInfo("./resources").GetFiles("material*.xml")
                 Dim sr As IO.StreamReader = fileInfo.OpenText
-                Dim json As String = sr.ReadToEnd
+                Dim materialXml As String = sr.ReadToEnd
                 sr.Close()
-                EncodeStringAsXmlNode(xmlDoc, materials, fileInfo.Name, json)
+                EncodeStringAsXmlNode(xmlDoc, materials, fileInfo.Name, materialXml)
             Next
 
             xmlDoc.Save(sfd.FileName)
