@@ -455,7 +455,7 @@ Public Class QuizRunTests
 End Class
 
 ''' <summary>
-''' The update and bad-question jobs against the IXROVIO stand-in, on the port the program's
+''' Updating question sets and submitting bad questions against the IXROVIO stand-in, on the port the program's
 ''' config names.
 ''' </summary>
 Public Class IxrovioTests

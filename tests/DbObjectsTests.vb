@@ -2,7 +2,7 @@ Imports dbObjects
 Imports Material
 
 ''' <summary>
-''' dbObjects' jobs, each test in its own temporary data folder, read back with modDbObjects.open.
+''' dbObjects' storage, each test in its own temporary data folder, read back with modDbObjects.open.
 ''' </summary>
 Public Class DbObjectsTests
     Implements IDisposable
