@@ -93,8 +93,8 @@ Public Class ctlTeam
                 Return False
             Else
                 ' For example, ending 3.2 s ago gives 32,000,000 ticks, which is 3.2 s, so this
-                ' returns True. If a pre-reference never ended, the time
-                ' since MinValue is huge and this returns False.
+                ' returns True. If a pre-reference never ended, the time since MinValue is huge and
+                ' this returns False.
                 Return (Now - _preReferenceEnded).Ticks / TimeSpan.TicksPerSecond < 5
             End If
         End Get
